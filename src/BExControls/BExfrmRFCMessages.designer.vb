@@ -1,4 +1,5 @@
 Namespace BExControls
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class BExfrmRFCMessages
     Inherits System.Windows.Forms.Form
 

@@ -2,7 +2,7 @@ Namespace BExControls
 ''' <summary>
 ''' Custom Dialog for RFC Messages
 ''' </summary>
-Public Class BExfrmRFCMessages
+Partial Public Class BExfrmRFCMessages
     Inherits System.Windows.Forms.Form
 
 #Region " Windows-Dialog Code "
@@ -19,10 +19,18 @@ Public Class BExfrmRFCMessages
 
     Private pMsgArray As System.Array
     Private pMsgInfo As String
+    '************************************************************************
+    '*	FUNCTION:    Initialise Dialog                                       *
+    '************************************************************************
     Public Sub InitDlg()
 
     End Sub
 
+    '************************************************************************
+    '*	PROCEDURE:   MsgInfo                                                 *
+    '*	PARAMETERS:  message text from RFC                                   *
+    '*	TASK:        One complete message                                    *
+    '************************************************************************
     Public WriteOnly Property MsgInfo() As String
         Set(ByVal Value As String)
             pMsgInfo = Value
@@ -30,6 +38,11 @@ Public Class BExfrmRFCMessages
             txtInfo.Text = pMsgInfo
         End Set
     End Property
+    '************************************************************************
+    '*	PROCEDURE:   MsgArray                                                *
+    '*	PARAMETERS:  message Tabelle from RFC                                *
+    '*	TASK:        Display content of the messages table                   *
+    '************************************************************************
     Public WriteOnly Property MsgArray() As System.Array
         Set(ByVal Value As System.Array)
             pMsgArray = Value
