@@ -1000,9 +1000,9 @@ Public Class BExBCHistoryTextBox2
     ''' </summary>
     Private Function GetIndexForKey(ByVal iKey As String) As Integer
         Dim lIndex As Integer
-        If Not (Me.MyBaseDatasource Is Nothing) Then
+        If Not (Me.oDatasource Is Nothing) Then
             Dim lObj As Object
-            For Each lObj In MyBaseDatasource
+            For Each lObj In oDatasource
                 If TypeOf lObj Is IBExCBItemKeyText Then
                     If CType(lObj, IBExCBItemKeyText).getKey = iKey Then
                         Return lIndex

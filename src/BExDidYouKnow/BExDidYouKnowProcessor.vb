@@ -191,7 +191,7 @@ Namespace BExDidYouKnow
 
         Private Sub SetIndex()
             If (mIndex >= mSeenMsgNumbers.Count) Then mIndex = 0
-            Dim tId As Integer = CInt(mSeenMsgNumbers.Item(mIndex))
+            Dim tId As Integer = CInt(mAllMsgNumbers.Item(CInt(mSeenMsgNumbers.Item(mIndex))))
             Dim tError As Boolean
             Dim tMsg As String = BExTextPool.BWMessage(mMsgClass, tId, "--", tError, Nothing)
             Dim tTitle As String = BExTextPool.BWTextReport("RSWADWADTEXTS", "I30", "Did you know:") + " " + tMsg

@@ -49,7 +49,7 @@ Friend Class FrmBExDidYouKnow
 
     Private Sub chkDontShow_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkDontShow.CheckedChanged
         ' Written on every change, so clearing the box brings the tips back next time.
-        BExLogManager.BExRegistryServices.RegistrySetBool(BExTrace.APPPrefix, BExDidYouKnowProcessor.cTIPOFDAYHIDE, CBool(Me.chkDontShow.Checked))
+        BExRegistryServices.RegistrySetBool(BExTrace.APPPrefix, BExDidYouKnowProcessor.cTIPOFDAYHIDE, CBool(Me.chkDontShow.Checked))
     End Sub
 
 

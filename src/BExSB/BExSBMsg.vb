@@ -27,6 +27,7 @@ Namespace BExSB
             eCancel = 9
             eTypeMask = &HF
             eTemporary = &H40
+            eCode = 9
         End Enum
         Protected Friend fState As EnumBEXSBState
         Protected Friend fFocusBehaviour As EnumBEXSBFocusBehaviour

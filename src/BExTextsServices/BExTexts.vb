@@ -57,7 +57,7 @@ Public Class BExTexts
 
         ' Server messages are passed on before the result is checked, so this also runs when the
         ' status ends up as -1.
-        processFatalMessages(lmessages, lerrCounter, lREFERENCE_DATE, "RSBEX_TEXTS_GET")
+        BExCATerminalIllness.processFatalMessages(lmessages, lerrCounter, lREFERENCE_DATE, "RSBEX_TEXTS_GET")
 
         ' A table that is Nothing and an empty table both count as "no text resource".
         If lTEXTS Is Nothing OrElse lTEXTS.Count = 0 Then

@@ -209,7 +209,7 @@ Public Class BExdlgTextpoolMaintenance
                     Try
                         com.sap.bi.et.Communication.CommunicationFactory.RSWAD.RSBEX_TEXTS_SET(lProd, lRepname, lWorkb, lSubrc, iTextTable, lTextFieldTable, lReturn)
                     Catch ex As Exception
-                        Global.BExCATerminalIllness.processFatalMessages(lReturn, lSubrc, lRepname, "RSBEX_TEXTS_GET")
+                        BExCATerminalIllness.processFatalMessages(lReturn, lSubrc, lRepname, "RSBEX_TEXTS_GET")
                     End Try
                     btnEditSave.Text = WADR3Text.WADText("M20", "Edit Mode")
                 End If
@@ -346,7 +346,7 @@ Public Class BExdlgTextpoolMaintenance
         Dim lSubrc As Integer
         com.sap.bi.et.Communication.CommunicationFactory.RSWAD.RSBEX_TEXTS_GET(lProd, lWorkb, lRepname, lInfo, lSubrc, rTextTable, lTextFieldTable, lReturn)
         ' Server messages are passed on with a return code of 0, whatever lSubrc holds.
-        Global.BExCATerminalIllness.processFatalMessages(lReturn, 0, lRepname, "RSBEX_TEXTS_GET")
+        BExCATerminalIllness.processFatalMessages(lReturn, 0, lRepname, "RSBEX_TEXTS_GET")
 
         ' The server reports the rights through lProd and lWorkb. Any non-empty value means change
         ' or delete is not allowed.
