@@ -76,13 +76,5 @@ Public Module TestHelpers
         Return Nothing
     End Function
 
-    ''' <summary>All the texts shown in a window, one a line.</summary>
-    Public Function TextsOf(ByVal iParent As Control) As String
-        Dim lTexts As String = iParent.Text & vbLf
-        For Each lControl As Control In iParent.Controls
-            lTexts &= TextsOf(lControl)
-        Next
-        Return lTexts
-    End Function
 
 End Module

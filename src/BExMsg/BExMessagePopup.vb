@@ -179,6 +179,7 @@ Partial Friend Class BExMessagePopup
             Me.lstMessageList.Visible = False
             Exit Sub
         End If
+        Me.lstMessageList.Visible = True
 
         For Each messageItem In pMessages
             'enable the message list for user session access check (for archiving)

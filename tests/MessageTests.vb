@@ -1,0 +1,139 @@
+Imports com.sap.bi.et.Common
+Imports com.sap.bi.et.Common.BExMsg
+Imports com.sap.bi.et.Communication
+
+Public Class MessageTests
+
+    Private Shared Function Row(Of T As {MessageRow, New})(ByVal iType As String, ByVal iClass As String, ByVal iNumber As String, ByVal iText As String) As T
+        Dim lRow As New T
+        lRow.MSGTY = iType : lRow.MSGID = iClass : lRow.MSGNO = iNumber : lRow.TEXT = iText : lRow.MSGV1 = "Q1"
+        Return lRow
+    End Function
+
+    ' Job 1: the message box lists the messages; OK hands the flag back.
+    <Fact>
+    Public Sub MessageBoxListsTheMessagesAndHandsBackTheFlag()
+        Dim lMessages As New BExMessages
+        lMessages.Append(New BExMessage(BExMessageType.Warning, "first"))
+        lMessages.Append(New BExMessage(BExMessageType.Error, "second"))
+        Dim lFlag As Boolean = False
+        Dim lListed As New List(Of String)
+        Drive(Sub() BExMessageGlobal.BExMsgBox(lMessages, "summary", "title", Nothing, True, "flag", lFlag), _
+              Sub(f)
+                  Assert.Equal("title", f.Text)
+                  Dim lList As ListView = CType(f.Controls.Find("lstMessageList", True)(0), ListView)
+                  For Each lItem As ListViewItem In lList.Items
+                      lListed.Add(lItem.SubItems(3).Text)
+                  Next
+                  CType(f.Controls.Find("chkShowAutomatically", True)(0), CheckBox).Checked = True
+                  FindButton(f, "OK").PerformClick()
+              End Sub)
+        Assert.Equal(New String() {"first", "second"}, lListed.ToArray)
+        Assert.True(lFlag)
+    End Sub
+
+    ' Job 1: a call without messages must not hide the list of later calls.
+    <Fact>
+    Public Sub MessageBoxShowsTheListAgainAfterACallWithoutMessages()
+        Dim lVisible As Boolean
+        Drive(Sub() BExMessageGlobal.BExMsgBox(New BExMessages, "nothing"), Click("OK"))
+        Dim lMessages As New BExMessages
+        lMessages.Append(New BExMessage(BExMessageType.Information, "again"))
+        Drive(Sub() BExMessageGlobal.BExMsgBox(lMessages), _
+              Sub(f)
+                  lVisible = f.Controls.Find("lstMessageList", True)(0).Visible
+                  FindButton(f, "OK").PerformClick()
+              End Sub)
+        Assert.True(lVisible)
+    End Sub
+
+    ' Job 2: server tables become messages classified by type, with their long text from the server.
+    <Fact>
+    Public Sub ServerMessagesAreClassifiedAndReadTheirLongText()
+        LogOnTo("messages.txt", "RSBOLAP" & vbTab & "12" & vbTab & "Query &1 fails" & vbTab & "Query &1 has no data")
+        Dim lTable As New RSBOLAP_BICS.BICS_PROV_MESSAGETable
+        lTable.Add(Row(Of RSBOLAP_BICS.BICS_PROV_MESSAGE)("W", "RSBOLAP", "12", "Query Q1 fails"))
+        lTable.Add(Row(Of RSBOLAP_BICS.BICS_PROV_MESSAGE)("A", "RSBOLAP", "13", "stop"))
+        lTable.Add(Row(Of RSBOLAP_BICS.BICS_PROV_MESSAGE)("S", "RSBOLAP", "14", "done"))
+        Dim lMessages As New BExMessages(lTable, True)
+        Assert.Equal(3, lMessages.Count)
+        Assert.Same(BExMessageType.Abort, lMessages.MaxMessageType)
+        Assert.Equal("Query Q1 has no data", lMessages(0).LongText)
+        lMessages.DeleteOptionalMessages()
+        Assert.Equal(2, lMessages.Count)
+        Assert.Same(BExMessageType.Warning, lMessages(0).Type)
+    End Sub
+
+    ' Job 2: rows of other tables are read by reflection; a failed call without messages gives text 118.
+    <Fact>
+    Public Sub AnyTableIsReadAndAFailedCallWithoutMessagesGivesText118()
+        LogOnTo("texts.txt", "RSOBJS_DIALOGTEXTS" & vbTab & "118" & vbTab & "Server failed")
+        Dim lTable As New RS_MIME_BROWSER.BICS_PROV_T_MESSAGE
+        lTable.Add(Row(Of RS_MIME_BROWSER.BICS_PROV_MESSAGE)("E", "MIME", "5", "no folder"))
+        Dim lRead As New BExMessages(CType(lTable, IEnumerable), False)
+        Assert.Same(BExMessageType.Error, lRead(0).Type)
+        Assert.Equal("MIME", lRead(0).DomainID)
+        Dim lFailed As New BExMessages(CType(New RS_MIME_BROWSER.BICS_PROV_T_MESSAGE, IEnumerable), False)
+        Assert.Equal("Server failed", lFailed(0).Text)
+        Assert.Same(BExMessageType.Error, lFailed.MaxMessageType)
+        Assert.Equal(0, New BExMessages(New RSWAD.BICS_PROV_T_MESSAGE, False).Count)
+    End Sub
+
+    <Fact>
+    Public Sub MessageTypesAreRankedBySeverity()
+        Assert.True(BExMessageType.Abort.IsGreater(BExMessageType.XMessage))
+        Assert.True(BExMessageType.Warning.IsGreater(BExMessageType.SystemMessage))
+        Assert.True(BExMessageType.Information.DisplayIsOptional)
+        Assert.False(BExMessageType.SystemMessage.DisplayIsOptional)
+        Assert.True(BExMessageType.Error.IsCriticalError)
+        Assert.False(BExMessageType.Error.IsFatalError)
+        Assert.True(BExMessageType.XMessage.IsFatalError)
+        Assert.Same(BExMessageType.Success, New BExMessages().MaxMessageType)
+    End Sub
+
+    ' Job 3: a critical box, then log off.
+    <Fact>
+    Public Sub FatalServerErrorLogsOffAfterTheBox()
+        LogOnTo()
+        Dim lConnectedWhileShown As Boolean
+        Drive(Sub() BExMessageGlobal.BExMsgHandleFatalServerError(), _
+              Sub(f)
+                  lConnectedWhileShown = CommunicationFactory.Connected
+                  FindButton(f, "OK").PerformClick()
+              End Sub)
+        Assert.True(lConnectedWhileShown)
+        Assert.False(CommunicationFactory.Connected)
+    End Sub
+
+    ' Job 6: the RFC error report; True when the user aborts.
+    <Fact>
+    Public Sub FatalMessagesReturnTrueOnAbort()
+        Dim lTable As New RSWAD.BICS_PROV_T_MESSAGE
+        lTable.Add(Row(Of RSWAD.BICS_PROV_MESSAGE)("E", "RSWAD", "7", "Report &1 locked"))
+        Assert.True(Drive(Function() BExCATerminalIllness.processFatalMessages(lTable, 4, "E", "RSBEX_TEXTS_GET"), Click("OK"), Click("Abort")))
+        Assert.False(Drive(Function() BExCATerminalIllness.processFatalMessages(lTable, 4, "", "RSBEX_TEXTS_GET"), Click("Retry")))
+        Assert.False(BExCATerminalIllness.processFatalMessages(New RZX2.BICS_PROV_T_MESSAGE, 0, ""))
+    End Sub
+
+    ' Job 15: the RFC messages dialog lists MsgInfo and MsgArray.
+    <Fact>
+    Public Sub RfcMessagesDialogListsTheMessages()
+        Dim lForm As New BExControls.BExfrmRFCMessages
+        lForm.MsgInfo = "RFC failed"
+        lForm.MsgArray = New String() {"E first", "W second"}
+        Drive(Sub() lForm.ShowDialog(), Sub(f) f.Close())
+        Assert.Equal("RFC failed", lForm.txtInfo.Text)
+        Assert.Equal("W second", lForm.lstRFCMsg.Items(1).Text)
+    End Sub
+
+    ' Job 29: the message form opens with its default title and flag text from the text pool.
+    <Fact>
+    Public Sub MessageFormOpensWithItsDefaultTexts()
+        LogOnTo("texts.txt", "RSOBJS_DIALOGTEXTS" & vbTab & "900" & vbTab & "Server Messages")
+        Dim lForm As New BExMessageForm
+        Drive(Sub() lForm.ShowDialog(), Sub(f) f.Close())
+        Assert.Equal("Server Messages", lForm.DefaultTitle)
+        Assert.Equal("Open Automatically On New Messages", lForm.DefaultFlagText)
+    End Sub
+
+End Class
