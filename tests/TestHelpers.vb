@@ -45,7 +45,9 @@ Public Module TestHelpers
                                     Dim lForm As Form = lOpen(lOpen.Count - 1)
                                     If lSeen.Contains(lForm) OrElse Not lForm.Visible Then Exit Sub
                                     lSeen.Add(lForm)
-                                    lQueue.Dequeue()(lForm)
+                                    Dim lAct As Action(Of Form) = lQueue.Dequeue()
+                                    ' Run outside the tick, so that a window the action opens gets its turn.
+                                    lForm.BeginInvoke(New Action(Sub() lAct(lForm)))
                                 End Sub
         lTimer.Start()
         Try
