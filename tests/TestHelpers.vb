@@ -79,4 +79,24 @@ Public Module TestHelpers
     End Function
 
 
+    ''' <summary>Raises a control's event as its input would, through its protected On... method.</summary>
+    Public Sub Raise(ByVal iControl As Control, ByVal iMethod As String, ByVal iArgs As EventArgs)
+        iControl.GetType.GetMethod(iMethod, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, _
+                                   New Type() {iArgs.GetType}, Nothing).Invoke(iControl, New Object() {iArgs})
+    End Sub
+
+    ''' <summary>A shown form holding the controls, top to bottom.</summary>
+    Public Function Host(ByVal ParamArray iControls As Control()) As Form
+        Dim lForm As New Form
+        lForm.Size = New Size(500, 400)
+        For i As Integer = iControls.Length - 1 To 0 Step -1
+            iControls(i).Dock = DockStyle.Top
+            iControls(i).TabIndex = i
+            lForm.Controls.Add(iControls(i))
+        Next
+        lForm.Show()
+        Application.DoEvents()
+        Return lForm
+    End Function
+
 End Module

@@ -26,7 +26,9 @@ Namespace BExSB
         Friend fStyle As Microsoft.VisualBasic.MsgBoxStyle
 
         Public Sub New(ByVal iPrompt As String, Optional ByVal iStyle As Microsoft.VisualBasic.MsgBoxStyle = MsgBoxStyle.OkOnly, Optional ByVal iTitle As String = Nothing)
-
+            fMsg = iPrompt
+            fStyle = iStyle
+            fTitle = iTitle
         End Sub
     End Class
 

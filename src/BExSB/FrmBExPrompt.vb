@@ -97,6 +97,8 @@ Public Class FrmBExPrompt
         'adds message to text box
         mForm.txtMessage.Text = iBEXPrompt.fMsg
 
+        mForm.SetButtons(iBEXPrompt.fStyle)
+        Return mForm.ShowDialog()
     End Function
 
     ''' <summary>

@@ -1,0 +1,175 @@
+Imports com.sap.bi.et.Common
+Imports com.sap.bi.et.Common.BExSB
+Imports com.sap.bi.et.Common.BExControls
+Imports com.sap.bi.et.Communication
+Imports Syncfusion.Windows.Forms.Tools
+Imports Syncfusion.Windows.Forms.Tools.XPMenus
+
+Public Class ControlTests
+
+    ' Job 9: messages reach every status bar; the system panel follows the connection; a click opens system information.
+    <Fact>
+    Public Sub StatusBarShowsMessagesAndTheSystem()
+        LogOnTo()
+        Dim lBar As New BExStatusBar(False)
+        Dim lForm As Form = Host(New TextBox, lBar)
+        Try
+            BExSBMgr.SetStatusBar(BExSBMsg.EnumBEXSBState.eWarning, "Saved" & vbCrLf & "3 rows")
+            Assert.Equal("Saved; 3 rows", lBar.pnlText.Text)
+            Assert.Equal("Q7B", lBar.pnlSystem.Text)
+            Shot("statusbar")
+            BExSBMgr.SetFocusOnSB()
+            Assert.True(lBar.pnlText.Focused)
+            Dim lPrompted As String = ""
+            Drive(Sub() Raise(lBar.pnlText, "OnDoubleClick", EventArgs.Empty), _
+                  Sub(f)
+                      lPrompted = f.Controls.Find("txtMessage", True)(0).Text
+                      FindButton(f, "OK").PerformClick()
+                  End Sub)
+            Assert.Equal("Saved" & vbCrLf & "3 rows", lPrompted)
+            Dim lSystem As String = ""
+            Drive(Sub() Raise(lBar.pnlSystem, "OnClick", EventArgs.Empty), _
+                  Sub(f)
+                      lSystem = f.Controls.Find("txtSystemID", True)(0).Text
+                      f.Close()
+                  End Sub)
+            Assert.Equal("Q7B", lSystem)
+            CommunicationFactory.LogOff()
+            Assert.Equal("Disconnected", lBar.pnlSystem.Text)
+        Finally
+            lBar.Terminate()
+            lForm.Close()
+        End Try
+    End Sub
+
+    ' Job 9: the busy counter counts starts and stops per application.
+    <Fact>
+    Public Sub BusyCounterCountsStartsAndStops()
+        BExSBMgr.ResetBusy("T9")
+        BExSBMgr.StartBusy("T9")
+        BExSBMgr.StartBusy("T9")
+        BExSBMgr.StopBusy("T9")
+        Assert.True(BExSBMgr.Busy("T9"))
+        BExSBMgr.StopBusy("T9")
+        Assert.False(BExSBMgr.Busy("T9"))
+        Assert.False(BExSBMgr.Busy("OTHER"))
+    End Sub
+
+    ' Job 10: the prompt box shows the buttons of the style and returns the one pressed.
+    <Fact>
+    Public Sub PromptBoxReturnsThePressedButton()
+        Dim lButtons As New List(Of String)
+        Dim lResult As DialogResult = Drive(Function() FrmBExPrompt.PromptBox("Delete the query?", MsgBoxStyle.YesNoCancel, "Confirm"), _
+            Sub(f)
+                Shot("prompt")
+                For Each lControl As Control In f.Controls.Find("pnlButtons", True)(0).Controls
+                    If lControl.Visible AndAlso lControl.Name <> "btnHelp" Then lButtons.Add(lControl.Name)
+                Next
+                FindButton(f, "No").PerformClick()
+            End Sub)
+        Assert.Equal(DialogResult.No, lResult)
+        lButtons.Sort()
+        Assert.Equal(New String() {"btnCancel", "btnNo", "btnYes"}, lButtons.ToArray)
+
+        Dim lTitle As String = ""
+        lResult = Drive(Function() FrmBExPrompt.BexPrompt(New BExSBPromptInfo("Go on?", MsgBoxStyle.OkCancel, "Question")), _
+            Sub(f)
+                lTitle = f.Text & "|" & f.Controls.Find("txtMessage", True)(0).Text
+                FindButton(f, "Cancel").PerformClick()
+            End Sub)
+        Assert.Equal(DialogResult.Cancel, lResult)
+        Assert.Equal("Question|Go on?", lTitle)
+
+        Assert.Equal(DialogResult.OK, FrmBExPrompt.PromptMessage(New BExSBMsg(BExSBMsg.EnumBEXSBState.eDark, "nothing")))
+        Assert.Equal(DialogResult.OK, Drive(Function() FrmBExPrompt.PromptMessage(New BExSBMsg(BExSBMsg.EnumBEXSBState.eWarning, "careful")), Click("OK")))
+    End Sub
+
+    ' Job 13: entered texts go into the history, which a new combo of the same name gets back.
+    <Fact>
+    Public Sub HistoryComboKeepsEnteredTexts()
+        Dim lName As String = "HistoryCombo" & Guid.NewGuid.ToString("N")
+        Dim lCombo As New BExHistoryComboBoxFromSyncfusion
+        lCombo.Name = lName
+        Dim lForm As Form = Host(lCombo, New TextBox)
+        lCombo.Text = "ZSALES_01"
+        Raise(lCombo, "OnLeave", EventArgs.Empty)
+        lForm.Close()
+        Dim lAgain As New BExHistoryComboBoxFromSyncfusion
+        lAgain.Name = lName
+        lForm = Host(lAgain)
+        Assert.Equal(New Object() {"ZSALES_01"}, New ArrayList(lAgain.Items).ToArray)
+        lForm.Close()
+    End Sub
+
+    ' Job 14: Tab moves into and out of the toolbar; the items' texts become their tooltips for screen readers.
+    <Fact>
+    Public Sub ToolbarTakesAndPassesTheFocus()
+        Dim lBefore As New TextBox, lAfter As New TextBox
+        Dim lBar As New BExXPToolbar
+        Dim lItem As New BarItem("")
+        lItem.Tooltip = "Open query"
+        lBar.Items.Add(lItem)
+        Dim lClicked As Boolean
+        AddHandler lItem.Click, Sub() lClicked = True
+        Dim lForm As Form = Host(lBefore, lBar, lAfter)
+        Try
+            lBar.Focus()
+            Application.DoEvents()
+            Assert.Equal("Open query", lItem.Text)
+            Raise(lBar, "OnKeyUp", New KeyEventArgs(Keys.Tab))
+            Assert.True(lBar.Focused)
+            Raise(lBar, "OnKeyUp", New KeyEventArgs(Keys.Tab))
+            Assert.True(lAfter.Focused)
+            Raise(lBar, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, 8, 8, 0))
+            Assert.True(lClicked)
+            lItem.Enabled = False
+            lBar.Focus()
+            Application.DoEvents()
+            Assert.True(lAfter.Focused)
+        Finally
+            lForm.Close()
+        End Try
+    End Sub
+
+    Private Class SearchableTree
+        Inherits BExTreeAdv
+        Public Sub Press(ByVal iKeys As Keys)
+            OnKeyDown(New KeyEventArgs(iKeys))
+        End Sub
+    End Class
+
+    ' Job 17: Ctrl+F finds a node, F3 the next one; the watermark text is drawn.
+    <Fact>
+    Public Sub TreeFindsNodesWithCtrlFAndF3()
+        Dim lTree As New SearchableTree
+        lTree.Height = 200
+        lTree.DisplayBackgroundText = True
+        lTree.BackgroundText = "No query"
+        Dim lQueries As New TreeNodeAdv("Queries")
+        lQueries.Nodes.Add(New TreeNodeAdv("Sales 2020"))
+        lQueries.Nodes.Add(New TreeNodeAdv("Sales 2021"))
+        lTree.Nodes.Add(lQueries)
+        lTree.Nodes.Add(New TreeNodeAdv("Workbooks"))
+        Dim lForm As Form = Host(lTree)
+        Try
+            Drive(Sub() lTree.Press(Keys.Control Or Keys.F), _
+                  Sub(f)
+                      f.Controls(0).Text = "Sales"
+                      For Each lControl As Control In f.Controls
+                          If TypeOf lControl Is TextBox Then lControl.Text = "Sales"
+                          If TypeOf lControl Is Button Then CType(lControl, Button).PerformClick()
+                      Next
+                  End Sub)
+            Assert.Equal("Sales 2020", lTree.SelectedNode.Text)
+            Assert.True(lQueries.Expanded)
+            lTree.Press(Keys.F3)
+            Assert.Equal("Sales 2021", lTree.SelectedNode.Text)
+            Shot("tree")
+            Drive(Sub() lTree.Press(Keys.F3), Click("No"))
+            Assert.Equal("Sales 2021", lTree.SelectedNode.Text)
+        Finally
+            lForm.Close()
+        End Try
+    End Sub
+
+End Class
