@@ -41,12 +41,16 @@ Namespace com.sap.bi.et.Communication.RS_MIME_BROWSER
                 e_t_messages.Add(lMessage)
                 Exit Sub
             End If
-            For Each lDir As String In Directory.GetDirectories(lFolder)
+            Dim lDirs As String() = Directory.GetDirectories(lFolder)
+            Dim lFiles As String() = Directory.GetFiles(lFolder)
+            Array.Sort(lDirs, StringComparer.OrdinalIgnoreCase)
+            Array.Sort(lFiles, StringComparer.OrdinalIgnoreCase)
+            For Each lDir As String In lDirs
                 Dim lEntry As New RSER_X_MIME_URL
-                lEntry.URL = Path.GetFileName(lDir) : lEntry.TYPE = "M_FOLDER" : lEntry.LOIO = Loio(lDir)
+                lEntry.URL = Path.GetFileName(lDir) : lEntry.TYPE = "M_FOLDER" : lEntry.LOIO = Loio(lDir) : lEntry.DESCRIPTION = lEntry.URL
                 e_t_folders.Add(lEntry)
             Next
-            For Each lFile As String In Directory.GetFiles(lFolder)
+            For Each lFile As String In lFiles
                 Dim lEntry As New RSER_X_MIME_URL
                 lEntry.URL = Path.GetFileName(lFile)
                 Fill(lEntry, lFile)
