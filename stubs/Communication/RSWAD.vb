@@ -95,13 +95,17 @@ Namespace com.sap.bi.et.Communication.RSWAD
 
         ''' <summary>
         ''' The transport check: an object without type or name is rejected; one without a package
-        ''' needs a package; one with a package and no request needs a request. Flags come back on the
-        ''' rows and overall ("X" or " ").
+        ''' needs a package; one with a package gets the system's transport layer (system.txt's
+        ''' TRANSPORT_LAYER) when it has none, and needs a request when it has none. Flags come back
+        ''' on the rows and overall ("X" or " ").
         ''' </summary>
         Public Sub RSBEXTR_CHECK_OBJECTS(ByVal i_simulate As String, ByRef e_package_required As String, ByRef e_request_required As String, _
                                          ByRef e_rejected As Integer, ByRef e_message As String, ByRef c_t_objects As RSBEXTR_T_TLOGO_TRANS, _
                                          ByRef e_t_messages As BICS_PROV_T_MESSAGE)
             e_package_required = " " : e_request_required = " " : e_rejected = 0 : e_message = ""
+            Dim lLayer As String = ""
+            Dim lSystem As Dictionary(Of String, String) = StandInServer.ReadSystem
+            If lSystem Is Nothing OrElse Not lSystem.TryGetValue("TRANSPORT_LAYER", lLayer) Then lLayer = ""
             For Each lObject As RSBEXTR_S_TLOGO_TRANS In c_t_objects
                 lObject.PACKAGE_REQUIRED = " " : lObject.REQUEST_REQUIRED = " "
                 If lObject.TLOGO.Trim = "" OrElse lObject.OBJNM.Trim = "" Then
@@ -111,8 +115,9 @@ Namespace com.sap.bi.et.Communication.RSWAD
                     e_t_messages.Add(lMessage)
                 ElseIf lObject.DEVCLASS.Trim = "" Then
                     lObject.PACKAGE_REQUIRED = "X" : e_package_required = "X"
-                ElseIf lObject.TRKORR.Trim = "" Then
-                    lObject.REQUEST_REQUIRED = "X" : e_request_required = "X"
+                Else
+                    If lObject.TARGET.Trim = "" Then lObject.TARGET = lLayer
+                    If lObject.TRKORR.Trim = "" Then lObject.REQUEST_REQUIRED = "X" : e_request_required = "X"
                 End If
             Next
             If e_rejected > 0 Then e_message = e_rejected & " object(s) rejected"
