@@ -36,6 +36,7 @@ Public Module TestHelpers
     Public Function Drive(Of T)(ByVal iShow As Func(Of T), ByVal ParamArray iActs As Action(Of Form)()) As T
         Dim lQueue As New Queue(Of Action(Of Form))(iActs)
         Dim lSeen As New List(Of Form)
+        Dim lError As Exception = Nothing
         Dim lTimer As New Timer
         lTimer.Interval = 100
         AddHandler lTimer.Tick, Sub()
@@ -47,14 +48,24 @@ Public Module TestHelpers
                                     lSeen.Add(lForm)
                                     Dim lAct As Action(Of Form) = lQueue.Dequeue()
                                     ' Run outside the tick, so that a window the action opens gets its turn.
-                                    lForm.BeginInvoke(New Action(Sub() lAct(lForm)))
+                                    lForm.BeginInvoke(New Action(Sub()
+                                                                     Try
+                                                                         lAct(lForm)
+                                                                     Catch ex As Exception
+                                                                         lError = ex
+                                                                         lForm.Close()
+                                                                     End Try
+                                                                 End Sub))
                                 End Sub
         lTimer.Start()
+        Dim lResult As T
         Try
-            Return iShow()
+            lResult = iShow()
         Finally
             lTimer.Stop()
         End Try
+        If lError IsNot Nothing Then Throw New Exception("A window's action failed", lError)
+        Return lResult
     End Function
 
     Public Sub Drive(ByVal iShow As Action, ByVal ParamArray iActs As Action(Of Form)())

@@ -244,8 +244,8 @@ Public Class BExdlgTextpoolMaintenance
         lcTRow = CType(cTtext.CreateNewRow, Communication.RSWAD.RSZW_X_TEXT)
         lcTRow.ENTRY = cTEXTDELETEMARKER
         lcTRow.REPORTNAME = cTXTTYPEBEX
-        lcTRow.LANG2 = lr.LANGU
-        lcTRow.TXTKEY = lr.KEY
+        lcTRow.LANG2 = CStr(lr("LANGU", DataRowVersion.Original))
+        lcTRow.TXTKEY = CStr(lr("KEY", DataRowVersion.Original))
         lcTRow.TXTTYPE = cTXTTYPEBEX
         cTtext.Add(lcTRow)
     End Sub
@@ -259,8 +259,8 @@ Public Class BExdlgTextpoolMaintenance
 
         Dim lChangeIT, lDeleteIT As String
 
-        ' No AcceptChanges follows this load, so every loaded row keeps RowState Added. On save it
-        ' is sent again as an added row, together with the edits.
+        ' AcceptChanges after the load marks the loaded rows Unchanged, so a save sends only the
+        ' edits, and a deleted row stays in the table as Deleted.
         dtsTexts.Clear()
         dtsTexts.BeginInit()
         For Each lRow In it_text
@@ -268,6 +268,7 @@ Public Class BExdlgTextpoolMaintenance
             dtsTexts.DTABEXTEXTPOOL.AddDTABEXTEXTPOOLRow(lRow.LANG2, lRow.TXTKEY, lRow.ENTRY, lRow.TXTKEY & ":" & lRow.ENTRY)
         Next
         dtsTexts.EndInit()
+        dtsTexts.AcceptChanges()
 
         dtgTextpool.ReadOnly = True
         lChangeIT = "N/A" : lDeleteIT = "N/A"
