@@ -48,8 +48,9 @@ End Class
 
 Public Class BExImageServices
 
-    ''' <summary>The shared small image of an index; the second index is not used.</summary>
+    ''' <summary>The shared small image of an index, Nothing for a negative one; the second index is not used.</summary>
     Public Shared Function SAPImageBySAPIndex(ByVal iIndex As Integer, ByVal iOverlayIndex As Integer) As Image
+        If iIndex < 0 Then Return Nothing
         Return BExSharedImageList.SmallImageList.Images(iIndex)
     End Function
 

@@ -243,8 +243,10 @@ Namespace BExTree
         End Property
 
         Private Sub InnerTree_DrawNode(ByVal sender As Object, ByVal e As DrawTreeNodeEventArgs)
-            e.DrawDefault = True
             If e.Bounds.IsEmpty Then Exit Sub
+            Dim lSelected As Boolean = (e.State And TreeNodeStates.Selected) <> 0
+            If lSelected Then e.Graphics.FillRectangle(SystemBrushes.Highlight, e.Bounds)
+            TextRenderer.DrawText(e.Graphics, e.Node.Text, Font, e.Bounds, If(lSelected, SystemColors.HighlightText, ForeColor), TextFormatFlags.VerticalCenter)
             Dim lX As Integer = ValueColumnLeft
             Dim lColumns As List(Of BExTreeHeader) = mHeaders.ValueColumns
             For Each lColumn As BExTreeHeader In lColumns

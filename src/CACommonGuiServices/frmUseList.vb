@@ -335,7 +335,7 @@ Friend Class frmUseList
     ''' Folder nodes are deselected and never become mSelectedNode, so the previous selection is
     ''' kept.
     ''' </summary>
-    Private Sub ocxTree_SelChange(ByVal Node As com.sap.bi.et.common.BExTree.IBExTreeNode, ByVal Index As Integer)
+    Private Sub ocxTree_SelChange(ByVal Node As com.sap.bi.et.common.BExTree.IBExTreeNode, ByVal Index As Integer) Handles ocxTree.SelChange
 
         ' Events raised with the tree control itself instead of a node are ignored.
         If TypeName(Node) = "SAPTableTree" Then
