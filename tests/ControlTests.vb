@@ -17,7 +17,6 @@ Public Class ControlTests
             BExSBMgr.SetStatusBar(BExSBMsg.EnumBEXSBState.eWarning, "Saved" & vbCrLf & "3 rows")
             Assert.Equal("Saved; 3 rows", lBar.pnlText.Text)
             Assert.Equal("Q7B", lBar.pnlSystem.Text)
-            Shot("statusbar")
             BExSBMgr.SetFocusOnSB()
             Assert.True(lBar.pnlText.Focused)
             Dim lPrompted As String = ""
@@ -61,7 +60,6 @@ Public Class ControlTests
         Dim lButtons As New List(Of String)
         Dim lResult As DialogResult = Drive(Function() FrmBExPrompt.PromptBox("Delete the query?", MsgBoxStyle.YesNoCancel, "Confirm"), _
             Sub(f)
-                Shot("prompt")
                 For Each lControl As Control In f.Controls.Find("pnlButtons", True)(0).Controls
                     If lControl.Visible AndAlso lControl.Name <> "btnHelp" Then lButtons.Add(lControl.Name)
                 Next
@@ -164,7 +162,6 @@ Public Class ControlTests
             Assert.True(lQueries.Expanded)
             lTree.Press(Keys.F3)
             Assert.Equal("Sales 2021", lTree.SelectedNode.Text)
-            Shot("tree")
             Drive(Sub() lTree.Press(Keys.F3), Click("No"))
             Assert.Equal("Sales 2021", lTree.SelectedNode.Text)
         Finally

@@ -21,7 +21,6 @@ Public Class DidYouKnowTests
                   lShown.Add(f.Text & "|" & lForm.TextBox1.Text)
                   lForm.btnNext.PerformClick()
                   lShown.Add(f.Text & "|" & lForm.TextBox1.Text)
-                  Shot("didyouknow")
                   lForm.btnPrev.PerformClick()
                   lShown.Add(f.Text & "|" & lForm.TextBox1.Text)
                   lForm.chkDontShow.Checked = True
@@ -56,7 +55,6 @@ Public Class DidYouKnowTests
                 Application.DoEvents()
                 Threading.Thread.Sleep(50)
             End While
-            Shot("dykcontrol")
             Assert.NotEqual(lFirst, lControl.txtMessage.Text)
             Assert.Contains(lControl.txtMessage.Text, cTips)
         Finally

@@ -65,7 +65,6 @@ Public Class OpenHistoryTests
             For Each lLink As Control In lList.Controls.Find("lblLinkName", True)
                 lLinks.Add(CType(lLink, LinkLabel))
             Next
-            Shot("linklist")
             Assert.Equal(2, lLinks.Count)
             Dim lSales As LinkLabel = lLinks.Find(Function(l) l.Text = "Sales (Q_SALES)")
             Raise(lSales, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(lSales.Links(0)))

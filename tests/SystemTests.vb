@@ -20,7 +20,6 @@ Public Class SystemTests
         Dim lSysInfo As String = ""
         Drive(Sub() BExSystemProperties.ShowSystemInformation(True), _
               Sub(f)
-                  Shot("sysprops")
                   lUsers.Add(Field(f, "txtUserName"))
                   Press(f, "btnDisconnect")
                   lUsers.Add(Field(f, "txtUserName"))
@@ -31,7 +30,6 @@ Public Class SystemTests
                   Press(f, "cmdOk")
               End Sub, _
               Sub(f)
-                  Shot("sysinfo")
                   lSysInfo = Field(f, "TextBox1")
                   f.Close()
               End Sub)

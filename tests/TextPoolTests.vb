@@ -21,7 +21,6 @@ Public Class TextPoolTests
             Sub(f)
                 Dim lDialog As BExdlgTextpoolMaintenance = CType(f, BExdlgTextpoolMaintenance)
                 Dim lTexts As dtsBExTextPoolTexts.DTABEXTEXTPOOLDataTable = lDialog.dtsTexts.DTABEXTEXTPOOL
-                Shot("textpool")
                 lDialog.btnEditSave.PerformClick()
                 Assert.False(lDialog.dtgTextpool.ReadOnly)
                 For Each lRow As dtsBExTextPoolTexts.DTABEXTEXTPOOLRow In New ArrayList(lTexts.Rows)

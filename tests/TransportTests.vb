@@ -52,7 +52,6 @@ Public Class TransportTests
         Dim lSecond As BExObjectPackageInfo = Info("QUERY2", "", "")
         Dim lResult As BExTransportableObjects.ValidationResult = Drive(Function() Objects(lFirst, lSecond).RunValidation(), _
             Sub(f)
-                Shot("transport")
                 f.Controls.Find("txtOnePackage", True)(0).Text = "ZSALES"
                 f.Controls.Find("txtOneRequest", True)(0).Text = "Q7BK900002"
                 FindButton(f, "OK").PerformClick()

@@ -34,7 +34,6 @@ Public Class UseListTests
                   CType(lForm.ocxTree.Nodes.item("WB"), IBExTreeNode).Selected = True
                   lForm.ocxTree.InnerTree.SelectedNode = lForm.ocxTree.InnerTree.Nodes(0).Nodes(1)
                   lSelected = lForm.SelectedObjID
-                  Shot("uselist")
                   lForm.cmdOK.PerformClick()
               End Sub)
         Assert.Equal(New String() {"Region is still used by the following objects", _

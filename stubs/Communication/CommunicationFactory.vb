@@ -182,7 +182,7 @@ Namespace com.sap.bi.et.Communication
         End Enum
         ''' <summary>The documentation page of a topic, as a file URL in the server folder's docu folder.</summary>
         Public Shared Function GetDocuUrl(ByVal iTopic As BExTopic) As String
-            Return New Uri(IO.Path.Combine(IO.Path.Combine(StandInServer.Folder, "docu"), iTopic.ToString & ".html")).AbsoluteUri
+            Return New Uri(IO.Path.GetFullPath(IO.Path.Combine(IO.Path.Combine(StandInServer.Folder, "docu"), iTopic.ToString & ".html"))).AbsoluteUri
         End Function
     End Class
 
