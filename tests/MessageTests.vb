@@ -32,6 +32,26 @@ Public Class MessageTests
         Assert.True(lFlag)
     End Sub
 
+    ' Job 1: a double-click writes the message's long text to an HTML file and opens it in the browser.
+    <Fact>
+    Public Sub DoubleClickOpensTheLongTextInTheBrowser()
+        LogOnTo("messages.txt", "RSWAD" & vbTab & "7" & vbTab & "Report &1 locked" & vbTab & "Report &1 is locked by another user.")
+        Dim lTemp As String = IO.Path.Combine(IO.Path.GetTempPath(), "bextemp_" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(lTemp)
+        Environment.SetEnvironmentVariable("TEMP", lTemp)
+        Environment.SetEnvironmentVariable("BEX_BROWSER", "true")
+        Dim lTable As New RSWAD.BICS_PROV_T_MESSAGE
+        lTable.Add(Row(Of RSWAD.BICS_PROV_MESSAGE)("E", "RSWAD", "7", "Report Q1 locked"))
+        Drive(Sub() BExMessageGlobal.BExMsgBox(New BExMessages(lTable, False)), _
+              Sub(f)
+                  Dim lList As ListView = CType(f.Controls.Find("lstMessageList", True)(0), ListView)
+                  lList.Items(0).Selected = True
+                  Raise(lList, "OnDoubleClick", EventArgs.Empty)
+                  FindButton(f, "OK").PerformClick()
+              End Sub)
+        Assert.Equal("Report Q1 is locked by another user.", IO.File.ReadAllText(IO.Path.Combine(lTemp, "BExError_RSWAD_7.html")))
+    End Sub
+
     ' Job 1: a call without messages must not hide the list of later calls.
     <Fact>
     Public Sub MessageBoxShowsTheListAgainAfterACallWithoutMessages()
