@@ -54,6 +54,27 @@ Public Class ControlTests
         Assert.False(BExSBMgr.Busy("OTHER"))
     End Sub
 
+    ' Job 16: the OK/Cancel control shows Help, OK and Cancel, and OK takes the focus when it is shown.
+    <Fact>
+    Public Sub OKCancelControlShowsItsButtonsWithOKFocused()
+        Dim lButtons As New BExOKCancel.ctlOKCancel
+        lButtons.Visible = False
+        Dim lForm As Form = Host(New TextBox, lButtons)
+        Try
+            lButtons.Visible = True
+            Application.DoEvents()
+            Dim lTexts As New List(Of String)
+            For Each lButton As Control In lButtons.Controls
+                If lButton.Visible Then lTexts.Add(lButton.Text)
+            Next
+            lTexts.Sort()
+            Assert.Equal(New String() {"Cancel", "Help", "OK"}, lTexts.ToArray)
+            Assert.True(lButtons.btnOK.Focused)
+        Finally
+            lForm.Close()
+        End Try
+    End Sub
+
     ' Job 10: the prompt box shows the buttons of the style and returns the one pressed.
     <Fact>
     Public Sub PromptBoxReturnsThePressedButton()
