@@ -27,7 +27,7 @@ Namespace BExSB
             eCancel = 9
             eTypeMask = &HF
             eTemporary = &H40
-            eCode = 9
+            eCode = 8
         End Enum
         Protected Friend fState As EnumBEXSBState
         Protected Friend fFocusBehaviour As EnumBEXSBFocusBehaviour
