@@ -10,13 +10,13 @@ Public Class MessageTests
         Return lRow
     End Function
 
-    ' Job 1: the message box lists the messages; OK hands the flag back.
+    ' Job 1: the message box lists the messages; the flag box starts with the caller's value and OK hands it back.
     <Fact>
     Public Sub MessageBoxListsTheMessagesAndHandsBackTheFlag()
         Dim lMessages As New BExMessages
         lMessages.Append(New BExMessage(BExMessageType.Warning, "first"))
         lMessages.Append(New BExMessage(BExMessageType.Error, "second"))
-        Dim lFlag As Boolean = False
+        Dim lFlag As Boolean = True
         Dim lListed As New List(Of String)
         Drive(Sub() BExMessageGlobal.BExMsgBox(lMessages, "summary", "title", Nothing, True, "flag", lFlag), _
               Sub(f)
@@ -25,20 +25,28 @@ Public Class MessageTests
                   For Each lItem As ListViewItem In lList.Items
                       lListed.Add(lItem.SubItems(3).Text)
                   Next
-                  CType(f.Controls.Find("chkShowAutomatically", True)(0), CheckBox).Checked = True
                   FindButton(f, "OK").PerformClick()
               End Sub)
         Assert.Equal(New String() {"first", "second"}, lListed.ToArray)
         Assert.True(lFlag)
+        Assert.True(CommunicationFactory.BExUserSettings.DisplayMessagesAutomatically)
+        Dim lTicked As Boolean = True
+        lFlag = False
+        Drive(Sub() BExMessageGlobal.BExMsgBox(lMessages, "summary", "title", Nothing, True, "flag", lFlag), _
+              Sub(f)
+                  lTicked = CType(f.Controls.Find("chkShowAutomatically", True)(0), CheckBox).Checked
+                  FindButton(f, "OK").PerformClick()
+              End Sub)
+        Assert.False(lTicked)
     End Sub
 
     ' Job 1: a double-click writes the message's long text to an HTML file and opens it in the browser.
     <Fact>
     Public Sub DoubleClickOpensTheLongTextInTheBrowser()
         LogOnTo("messages.txt", "RSWAD" & vbTab & "7" & vbTab & "Report &1 locked" & vbTab & "Report &1 is locked by another user.")
-        Dim lTemp As String = IO.Path.Combine(IO.Path.GetTempPath(), "bextemp_" & Guid.NewGuid.ToString("N"))
-        IO.Directory.CreateDirectory(lTemp)
-        Environment.SetEnvironmentVariable("TEMP", lTemp)
+        Dim lFile As String = IO.Path.Combine(IO.Path.GetTempPath(), "BExError_RSWAD_7.html")
+        IO.File.Delete(lFile)
+        Environment.SetEnvironmentVariable("TEMP", Nothing)
         Environment.SetEnvironmentVariable("BEX_BROWSER", "true")
         Dim lTable As New RSWAD.BICS_PROV_T_MESSAGE
         lTable.Add(Row(Of RSWAD.BICS_PROV_MESSAGE)("E", "RSWAD", "7", "Report Q1 locked"))
@@ -49,7 +57,7 @@ Public Class MessageTests
                   Raise(lList, "OnDoubleClick", EventArgs.Empty)
                   FindButton(f, "OK").PerformClick()
               End Sub)
-        Assert.Equal("Report Q1 is locked by another user.", IO.File.ReadAllText(IO.Path.Combine(lTemp, "BExError_RSWAD_7.html")))
+        Assert.Equal("Report Q1 is locked by another user.", IO.File.ReadAllText(lFile))
     End Sub
 
     ' Job 1: a call without messages must not hide the list of later calls.

@@ -19,11 +19,13 @@ Public Class ServiceTests
         Return lWriter.ToString
     End Function
 
-    ' Job 4: the application error popup shows the tool info and both log-file links.
+    ' Job 4: the application error popup shows the tool info and both log-file links; a link opens in the browser.
     <Fact>
     Public Sub AssertPopupShowsToolInfoAndBothLogLinks()
-        BExAssertMessagePopup.Init("Designer", "/tmp/first.log", "/tmp/second.log", "Designer 7.0")
+        Dim lLog As String = Path.Combine(Path.GetTempPath(), "bexlog_" & Guid.NewGuid.ToString("N") & ".log")
+        BExAssertMessagePopup.Init("Designer", lLog, "/tmp/second.log", "Designer 7.0")
         BExAssertMessagePopup.DisplaySecondLink = True
+        Environment.SetEnvironmentVariable("BEX_BROWSER", "touch")
         Dim lShown As New List(Of String)
         Drive(Sub() BExAssertMessagePopup.Popup("E-LOAD", "disk full", "details"), _
               Sub(f)
@@ -31,9 +33,16 @@ Public Class ServiceTests
                       Dim lControl As Control = f.Controls.Find(lName, True)(0)
                       lShown.Add(If(lControl.Visible, lControl.Text, "-"))
                   Next
+                  Dim lLink As LinkLabel = CType(f.Controls.Find("lnkAtt1", True)(0), LinkLabel)
+                  Raise(lLink, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(lLink.Links(0)))
                   FindButton(f, "Continue").PerformClick()
               End Sub)
-        Assert.Equal(New String() {"Designer 7.0", "/tmp/first.log", "/tmp/second.log", "Internal Error ID: E-LOAD"}, lShown.ToArray)
+        Assert.Equal(New String() {"Designer 7.0", lLog, "/tmp/second.log", "Internal Error ID: E-LOAD"}, lShown.ToArray)
+        For i As Integer = 1 To 50
+            If File.Exists(lLog) Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.True(File.Exists(lLog))
     End Sub
 
     ' Job 5: trace lines pass the level set for the application; failed checks pop up, or throw in unit-test mode.
@@ -46,6 +55,7 @@ Public Class ServiceTests
                                           Log.Push(Log.Level.Info, "opened query")
                                       End Sub)
         Assert.Contains("disk almost full", lTrace)
+        Assert.Contains("########## --> ", lTrace)
         Assert.DoesNotContain("opened query", lTrace)
         Assert.Equal("TESTAPP", BExTrace.APPPrefix)
         Dim lPopupID As String = ""

@@ -23,8 +23,6 @@ Public Class BExAssertMessagePopup
         mToolName = lToolName
     End Sub
 
-    Private Declare Ansi Function ShellExecute Lib "shell32" Alias "ShellExecuteA" (ByVal hWnd As Integer, ByVal iOperation As String, ByVal iFile As String, ByVal iParameters As String, ByVal iDirectory As String, ByVal iShowCmd As Short) As Integer
-
     Private Shared mDisplayToolInfo As Boolean = True
     Public Shared Property DisplayToolInfo() As Boolean
         Get
@@ -127,8 +125,8 @@ Public Class BExAssertMessagePopup
     End Sub
 
     Private Shared Function LaunchWebBrowser(ByVal iUrl As String) As Boolean
-        ' hWnd 0 gives no owner window, and show command 1 opens the target in a normal window.
-        Return ShellExecute(0, "open", iUrl, "", "", 1) = 0
+        ' The link opens in the browser, as the message box opens its help file.
+        Return System.Diagnostics.Process.Start(CommunicationFactory.DefaultBrowser, iUrl) IsNot Nothing
     End Function
 End Class
 End Namespace

@@ -147,6 +147,7 @@ Partial Friend Class BExMessagePopup
 
         'user flag
         Me.chkShowAutomatically.Visible = piShowFlag
+        Me.chkShowAutomatically.Checked = piFlagValue
         If piShowFlag Then
             Me.chkShowAutomatically.Text = piFlagText
             ' Empty flag text falls back to the default caption.
@@ -234,8 +235,7 @@ Partial Friend Class BExMessagePopup
 
         ' The name uses only DomainID and Number, so the same message always reuses one file, e.g.
         ' BExError_BRAIN_863.html.
-        Dim fname As String = System.Environment.GetEnvironmentVariable("TEMP") & _
-                              System.IO.Path.DirectorySeparatorChar & _
+        Dim fname As String = System.IO.Path.GetTempPath() & _
                               "BExError_" & _
                               ToFileNamePart(iMessage.DomainID) & "_" & ToFileNamePart(iMessage.Number) & _
                               ".html"

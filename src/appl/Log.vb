@@ -429,10 +429,12 @@ Public Class Log
                 ' zero-padded. For example, 7 ms after 14:05:09 shows as 14:05:09.7.
                 Dim lCurrentTime As String = String.Concat(DateTime.Now.ToLongTimeString(), ".", CStr(DateTime.Now.Millisecond))
 
-                If lLastCallingMethod <> "-INIT-" AndAlso lLastCallingMethod <> lCallingMethod Then
+                If lLastCallingMethod <> lCallingMethod Then
 
-                    System.Diagnostics.Trace.WriteLine(lCurrentTime & " ########## END " & lLastCallingMethod & " ##########")
-                    System.Diagnostics.Trace.WriteLine("")
+                    If lLastCallingMethod <> "-INIT-" Then
+                        System.Diagnostics.Trace.WriteLine(lCurrentTime & " ########## END " & lLastCallingMethod & " ##########")
+                        System.Diagnostics.Trace.WriteLine("")
+                    End If
                     lLastCallingMethod = lCallingMethod
 
                     System.Diagnostics.Trace.WriteLine("-----------------------------------------------------------")
