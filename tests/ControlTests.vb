@@ -26,6 +26,9 @@ Public Class ControlTests
                       FindButton(f, "OK").PerformClick()
                   End Sub)
             Assert.Equal("Saved" & vbCrLf & "3 rows", lPrompted)
+            BExSBMgr.SetBusyStateWAD("WAD", True, "Running")
+            BExSBMgr.SetBusyStateWAD("WAD", False, "Web template finished")
+            Assert.Equal("Web template finished", lBar.pnlText.Text)
             Dim lSystem As String = ""
             Drive(Sub() Raise(lBar.pnlSystem, "OnClick", EventArgs.Empty), _
                   Sub(f)
@@ -75,20 +78,29 @@ Public Class ControlTests
         End Try
     End Sub
 
-    ' Job 10: the prompt box shows the buttons of the style and returns the one pressed.
+    ' Job 10: the prompt box shows the buttons of the style, focused on the default one, and returns the one pressed.
     <Fact>
     Public Sub PromptBoxReturnsThePressedButton()
         Dim lButtons As New List(Of String)
+        Dim lFocused As String = ""
         Dim lResult As DialogResult = Drive(Function() FrmBExPrompt.PromptBox("Delete the query?", MsgBoxStyle.YesNoCancel, "Confirm"), _
             Sub(f)
                 For Each lControl As Control In f.Controls.Find("pnlButtons", True)(0).Controls
                     If lControl.Visible AndAlso lControl.Name <> "btnHelp" Then lButtons.Add(lControl.Name)
                 Next
+                lFocused = f.ActiveControl.Name
                 FindButton(f, "No").PerformClick()
             End Sub)
         Assert.Equal(DialogResult.No, lResult)
+        Assert.Equal("btnYes", lFocused)
         lButtons.Sort()
         Assert.Equal(New String() {"btnCancel", "btnNo", "btnYes"}, lButtons.ToArray)
+        Drive(Function() FrmBExPrompt.PromptBox("Delete ZQ1?", MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Confirm delete"), _
+              Sub(f)
+                  lFocused = f.ActiveControl.Name
+                  f.Close()
+              End Sub)
+        Assert.Equal("btnNo", lFocused)
 
         Dim lTitle As String = ""
         lResult = Drive(Function() FrmBExPrompt.BexPrompt(New BExSBPromptInfo("Go on?", MsgBoxStyle.OkCancel, "Question")), _
@@ -117,6 +129,7 @@ Public Class ControlTests
         lAgain.Name = lName
         lForm = Host(lAgain)
         Assert.Equal(New Object() {"ZSALES_01"}, New ArrayList(lAgain.Items).ToArray)
+        Assert.Equal(New ComboBox().ItemHeight, lAgain.ItemHeight)
         lForm.Close()
     End Sub
 

@@ -37,16 +37,22 @@ Public Class HistoryTextBoxTests
         lBox.RegKeyAppKey = lApp
         lBox.RegKeyValueKey = "QUERY"
         lBox.SetHistoryOn(lApp, "QUERY_HIST")
-        For Each lKey As String In New String() {"ZFIRST", "ZSECOND", "ZFIRST"}
+        For Each lKey As String In New String() {"ZFIRST", "ZSECOND", "ZFIRST", "ZTHIRD"}
             lBox.SetKey(lKey)
             lBox.CommitKeyToHistory()
         Next
+        ' The drop-down of the same box follows the history, and a picked row gives its own key.
+        Assert.Equal(New Object() {"ZTHIRD", "ZFIRST", "ZSECOND"}, New ArrayList(lBox.Items).ToArray)
+        Assert.Equal("ZTHIRD", lBox.Text)
+        lBox.SelectedIndex = 1
+        Raise(lBox, "OnSelectionChangeCommitted", EventArgs.Empty)
+        Assert.Equal("ZFIRST", lBox.Key)
         lForm.Close()
-        Assert.Equal("ZFIRST" & vbLf & "ZSECOND", BExRegistryServices.RegistryGet(lApp, "QUERY_HIST", ""))
+        Assert.Equal("ZTHIRD" & vbLf & "ZFIRST" & vbLf & "ZSECOND", BExRegistryServices.RegistryGet(lApp, "QUERY_HIST", ""))
         Dim lAgain As New BExBCHistoryTextBox2
         lForm = Host(lAgain)
         lAgain.SetHistoryOn(lApp, "QUERY_HIST")
-        Assert.Equal(New Object() {"ZFIRST", "ZSECOND"}, New ArrayList(lAgain.Items).ToArray)
+        Assert.Equal(New Object() {"ZTHIRD", "ZFIRST", "ZSECOND"}, New ArrayList(lAgain.Items).ToArray)
         lForm.Close()
     End Sub
 

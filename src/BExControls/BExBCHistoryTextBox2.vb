@@ -359,8 +359,7 @@ Public Class BExBCHistoryTextBox2
     Public Sub SetHistoryOn(ByVal iAppKey As String, ByVal iHistoryRegKey As String)
         Dim lHistoryEnabledSet As BExHistoryEnabledSet = New BExHistoryEnabledSet()
         lHistoryEnabledSet.HistoryLength = cHistoryLength
-        ' The old autocomplete entries are cleared before the category changes, because
-        ' FillStringDataSource only adds items and never removes them.
+        ' The old autocomplete entries are cleared before the category changes.
         MyBase.AutoCompleteControl.ResetHistory()
         MyBase.AutoCompleteControl.CaseSensitive = True
         MyBase.AutoCompleteControl.AutoSerialize = False
@@ -416,6 +415,8 @@ Public Class BExBCHistoryTextBox2
 
         Dim mSelStart As Integer = MyBase.SelectionStart
         If smDebug Then DebugOut("FillString ClearItems: " & Me.TextSafe & " selstart " & mSelStart.ToString)
+        Dim lText As String = MyBase.Text
+        MyBase.AutoCompleteControl.ResetHistory()
         If Not oDatasource Is Nothing Then
             Dim mindex As Integer = 0
             For Each obj As Object In oDatasource
@@ -433,6 +434,7 @@ Public Class BExBCHistoryTextBox2
                 DebugOut("FillSTring " & Me.TextSafe)
             End If
         End If
+        If MyBase.Text <> lText Then MyBase.Text = lText
     End Sub
 
     ''' <summary>

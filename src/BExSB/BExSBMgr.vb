@@ -150,9 +150,9 @@ Namespace BExSB
             Else
                 ResetBusy(iAppPrefix)
                 If iText Is String.Empty OrElse iText.Length = 0 Then
-                    SetStatusBarWAD(BExSBMsg.EnumBEXSBState.eInformation, iText, BExSBMsg.EnumBEXSBFocusBehaviour.Default_FocusOnECA)
-                Else
                     SetStatusBarWAD(BExSBMsg.EnumBEXSBState.eDark, "", BExSBMsg.EnumBEXSBFocusBehaviour.Default_FocusOnECA)
+                Else
+                    SetStatusBarWAD(BExSBMsg.EnumBEXSBState.eInformation, iText, BExSBMsg.EnumBEXSBFocusBehaviour.Default_FocusOnECA)
                 End If
             End If
             ' True only on the start path, since ResetBusy always leaves the counter at 0.

@@ -254,6 +254,7 @@ Public Class FrmBExPrompt
             Case MsgBoxStyle.DefaultButton3
                 AcceptButton = btnThree
         End Select
+        If AcceptButton IsNot Nothing Then ActiveControl = CType(AcceptButton, Control)
 
         ResumeLayout()
         Refresh()

@@ -103,6 +103,16 @@ Namespace Syncfusion.Windows.Forms.Tools
             AutoCompleteSource = Global.System.Windows.Forms.AutoCompleteSource.ListItems
         End Sub
 
+        ''' <summary>Taken for owner-drawn rows only: normally drawn rows keep their font's height, as a .NET ComboBox does.</summary>
+        Public Shadows Property ItemHeight() As Integer
+            Get
+                Return MyBase.ItemHeight
+            End Get
+            Set(ByVal value As Integer)
+                If DrawMode <> DrawMode.Normal Then MyBase.ItemHeight = value
+            End Set
+        End Property
+
         Public ReadOnly Property AutoCompleteControl() As AutoCompleteControl
             Get
                 Return mAutoComplete
