@@ -235,6 +235,7 @@ Public Class BExTreeAdv
             InitializeComponent()
         End If
         oSearch.Clear()
+        oForm.ActiveControl = oSearch
         ' A new search from the dialog always starts again from the top.
         mFound.Clear()
         If oForm.ShowDialog(Me) = DialogResult.OK _

@@ -76,6 +76,21 @@ Public Class ControlTests
         Finally
             lForm.Close()
         End Try
+        ' On a dialog, OK and Cancel close it with their result; Help asks the host for help.
+        For Each lPressed As String In New String() {"OK", "Cancel"}
+            Dim lDialog As Form = Host(New BExOKCancel.ctlOKCancel)
+            FindButton(lDialog, lPressed).PerformClick()
+            Application.DoEvents()
+            Assert.False(lDialog.Visible)
+            Assert.Equal(If(lPressed = "OK", DialogResult.OK, DialogResult.Cancel), lDialog.DialogResult)
+        Next
+        Dim lHelped As Boolean
+        Dim lWithHelp As New BExOKCancel.ctlOKCancel
+        AddHandler lWithHelp.HelpRequested, Sub() lHelped = True
+        Dim lHost As Form = Host(lWithHelp)
+        FindButton(lWithHelp, "Help").PerformClick()
+        lHost.Close()
+        Assert.True(lHelped)
     End Sub
 
     ' Job 10: the prompt box shows the buttons of the style, focused on the default one, and returns the one pressed.
@@ -186,11 +201,10 @@ Public Class ControlTests
         Try
             Drive(Sub() lTree.Press(Keys.Control Or Keys.F), _
                   Sub(f)
-                      f.Controls(0).Text = "Sales"
-                      For Each lControl As Control In f.Controls
-                          If TypeOf lControl Is TextBox Then lControl.Text = "Sales"
-                          If TypeOf lControl Is Button Then CType(lControl, Button).PerformClick()
-                      Next
+                      f.Controls.Find("oSearch", True)(0).Text = "Sales"
+                      ' A click on OK moves the focus to it.
+                      f.ActiveControl = FindButton(f, "OK")
+                      FindButton(f, "OK").PerformClick()
                   End Sub)
             Assert.Equal("Sales 2020", lTree.SelectedNode.Text)
             Assert.True(lQueries.Expanded)
@@ -198,6 +212,14 @@ Public Class ControlTests
             Assert.Equal("Sales 2021", lTree.SelectedNode.Text)
             Drive(Sub() lTree.Press(Keys.F3), Click("No"))
             Assert.Equal("Sales 2021", lTree.SelectedNode.Text)
+            ' The search dialog opens again with the focus in its search field.
+            Dim lFocused As Control = Nothing
+            Drive(Sub() lTree.Press(Keys.Control Or Keys.F), _
+                  Sub(f)
+                      lFocused = f.ActiveControl
+                      f.Close()
+                  End Sub)
+            Assert.IsType(Of TextBox)(lFocused)
         Finally
             lForm.Close()
         End Try

@@ -143,15 +143,18 @@ Public Class MessageTests
         Assert.False(BExCATerminalIllness.processFatalMessages(New RZX2.BICS_PROV_T_MESSAGE, 0, ""))
     End Sub
 
-    ' Job 15: the RFC messages dialog lists MsgInfo and MsgArray.
+    ' Job 15: the RFC messages dialog lists MsgInfo and, below it, MsgArray in columns wide enough to read.
     <Fact>
     Public Sub RfcMessagesDialogListsTheMessages()
         Dim lForm As New BExControls.BExfrmRFCMessages
+        lForm.InitDlg()
         lForm.MsgInfo = "RFC failed"
-        lForm.MsgArray = New String() {"E first", "W second"}
+        lForm.MsgArray = New String() {"E first", "W RSWAD (7) Report ZQ1 is locked by another user"}
         Drive(Sub() lForm.ShowDialog(), Sub(f) f.Close())
         Assert.Equal("RFC failed", lForm.txtInfo.Text)
-        Assert.Equal("W second", lForm.lstRFCMsg.Items(1).Text)
+        Assert.Equal("E first", lForm.lstRFCMsg.Items(0).Text)
+        Assert.True(lForm.lstRFCMsg.Top >= lForm.txtInfo.Bottom)
+        Assert.True(lForm.lstRFCMsg.Columns(0).Width >= TextRenderer.MeasureText(lForm.lstRFCMsg.Items(1).Text, lForm.lstRFCMsg.Font).Width)
     End Sub
 
     ' Job 29: the message form opens with its default title and flag text from the text pool.

@@ -53,7 +53,7 @@ Partial Class BExfrmRFCMessages
         Me.lstRFCMsg.GridLines = True
         Me.lstRFCMsg.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.Nonclickable
         Me.lstRFCMsg.HideSelection = False
-        Me.lstRFCMsg.Location = New System.Drawing.Point(0, 0)
+        Me.lstRFCMsg.Location = New System.Drawing.Point(8, 72)
         Me.lstRFCMsg.MultiSelect = False
         Me.lstRFCMsg.Name = "lstRFCMsg"
         Me.lstRFCMsg.Size = New System.Drawing.Size(720, 97)

@@ -52,6 +52,7 @@ Partial Public Class BExfrmRFCMessages
             For Each newItem In pMsgArray
                 lstRFCMsg.Items.Add(newItem)
             Next
+            lstRFCMsg.AutoResizeColumns(ColumnHeaderAutoResizeStyle.ColumnContent)
         End Set
     End Property
 End Class

@@ -23,12 +23,25 @@ Public Class ctlOKCancel
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        CloseForm(DialogResult.Cancel)
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click
+        CloseForm(DialogResult.OK)
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnHelp.Click
+        OnHelpRequested(New HelpEventArgs(MousePosition))
+    End Sub
+
+    ''' <summary>
+    ''' Closes the form holding the control with iResult.
+    ''' </summary>
+    Private Sub CloseForm(ByVal iResult As DialogResult)
+        Dim lForm As Form = FindForm()
+        If lForm Is Nothing Then Exit Sub
+        lForm.DialogResult = iResult
+        lForm.Close()
     End Sub
 
 End Class
