@@ -1,6 +1,7 @@
 Imports System.IO
 Imports com.sap.bi.et.Common
 Imports com.sap.bi.et.Common.BexMime
+Imports com.sap.bi.et.Common.appl
 
 Public Class MimeTests
 
@@ -67,6 +68,22 @@ Public Class MimeTests
         Assert.Equal(DialogResult.OK, lResult)
         Assert.Equal("/sap/bw/Customer/banner.png", lBrowser.SelectedImage.FullPath)
         Assert.Equal(40, lBrowser.SelectedImage.Image.Width)
+        ' A path that is not in the repository opens on its nearest folder.
+        Dim lMissing As New Browser
+        lMissing.Path = "/sap/bw/Customer/Nowhere"
+        lMissing.Filters = New Hashtable
+        Dim lListed As String = ""
+        Log.Trace.UnitTestsMode = True
+        Try
+            Drive(Function() lMissing.ShowDialog(), _
+                  Sub(f)
+                      lListed = Items(CType(f.Controls.Find("lstMimes", True)(0), ListView))
+                      f.Close()
+                  End Sub)
+        Finally
+            Log.Trace.UnitTestsMode = False
+        End Try
+        Assert.Equal("Logos,banner,dot", lListed)
     End Sub
 
     Private Shared Function Details(ByVal iList As ListView) As String
@@ -85,6 +102,8 @@ Public Class MimeTests
         lBrowser.Path = "/sap/bw/Customer"
         lBrowser.Init()
         Dim lSeen As New List(Of String)
+        ' Errors that the picker would pop up are thrown instead.
+        Log.Trace.UnitTestsMode = True
         Dim lResult As DialogResult = Drive(Function() lBrowser.ShowDialog(), _
             Sub(f)
                 Dim lList As ListView = CType(f.Controls.Find("lstFolder", True)(0), ListView)
@@ -95,13 +114,34 @@ Public Class MimeTests
                 CType(f.Controls.Find("btnUp", True)(0), Button).PerformClick()
                 CType(f.Controls.Find("btnReloadAll", True)(0), Button).PerformClick()
                 lSeen.Add(Details(lList))
+                ' After an image is shown, a click on a folder and a folder chosen in the path combo do not resize it.
+                Choose(lList, "banner.png")
+                Choose(lList, "Logos")
+                Raise(lList, "OnDoubleClick", EventArgs.Empty)
+                Choose(lList, "logo.png")
+                Dim lCombo As ComboBox = CType(f.Controls.Find("cmbFolder", True)(0), ComboBox)
+                lCombo.SelectedIndex = 1
+                lSeen.Add(lCombo.Text & ": " & Items(lList))
                 Choose(lList, "banner.png")
                 CType(f.Controls.Find("btnOKOriginal", True)(0), Button).PerformClick()
             End Sub)
-        Assert.Equal(New String() {"Logos N/A,banner.png N/A,dot.gif N/A", "Old N/A,logo.png N/A", "Logos N/A,banner.png 40 x 20,dot.gif 8 x 8"}, lSeen.ToArray)
+        Assert.Equal(New String() {"Logos N/A,banner.png N/A,dot.gif N/A", "Old N/A,logo.png N/A", "Logos N/A,banner.png 40 x 20,dot.gif 8 x 8", "Customer: Logos,banner.png,dot.gif"}, lSeen.ToArray)
         Assert.Equal(DialogResult.OK, lResult)
         Assert.Equal("/sap/bw/Customer/banner.png", lBrowser.SelectedImage.FullPath)
         Assert.Equal(40, lBrowser.SelectedImage.CurrentWidth)
+        Log.Trace.UnitTestsMode = False
+        ' A path that is not in the repository is reported.
+        Dim lMissing As New tools.MimeFallBackBrowser
+        lMissing.Path = "/sap/bw/Customer/Nowhere"
+        Dim lReported As String = ""
+        Drive(Sub() lMissing.Init(), _
+              Sub(f)
+                  ' Mono's message box draws its text itself: it is read from the box's field.
+                  lReported = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                  f.Close()
+              End Sub, _
+              Sub(f) f.Close())
+        Assert.Contains("'/sap/bw/Customer/Nowhere' was not found", lReported)
     End Sub
 
     ' Job 20: folders, files and images from the server; an image dumped to a file.
@@ -117,11 +157,9 @@ Public Class MimeTests
         Dim lBoth As Services.BExMimeFileList = Services.GetBexMimeFiles(New ArrayList(New String() {"/SAP/BW/Customer/banner.png", "/sap/bw/Customer/dot.gif"}))
         Assert.Equal(2, lBoth.Count)
         Assert.Equal(8, lBoth.GetImage("/sap/bw/Customer/dot.gif").Image.Width)
-        ' The dump path is written with backslashes, as on the library's home platform.
-        Directory.SetCurrentDirectory(Path.GetTempPath())
-        Dim lTarget As String = "bexdump_" & Guid.NewGuid.ToString("N")
+        Dim lTarget As String = Path.Combine(Path.GetTempPath(), "bexdump_" & Guid.NewGuid.ToString("N"))
         Assert.True(lLogo.DumpImageToFile(lTarget))
-        Using lDumped As New Bitmap(lTarget & "\sap\bw\Customer\Logos\logo.png")
+        Using lDumped As New Bitmap(Path.Combine(lTarget, "sap", "bw", "Customer", "Logos", "logo.png"))
             Assert.Equal(600, lDumped.Width)
         End Using
         Assert.Equal("/sap/bw/", Services.PrepareMimePath("/elsewhere/x.gif"))

@@ -381,7 +381,7 @@ Namespace BexMime
                     ' path anlegen
                     BExFileServices.AssurePathExistsFN(lFullPathToSave.Substring(0, lFullPathToSave.LastIndexOf("\")))
 
-                    Image.Save(lFullPathToSave)
+                    Image.Save(lFullPathToSave.Replace("\"c, System.IO.Path.DirectorySeparatorChar))
                     Return True
                 Else
                     Return False

@@ -618,6 +618,7 @@ Public Class MimeFallBackBrowser
 			Exit Sub
 		End If
 		Me.Cursor = Cursors.WaitCursor
+		mSelfRatioUpdate = True
 		Try
 			If lstFolder.SelectedItems.Count > 0 Then
 				Dim lLocalItem As ListViewItem
@@ -651,6 +652,7 @@ Public Class MimeFallBackBrowser
 		Catch ex As Exception
 			Log.Trace.Exception(ex, Nothing)
 		End Try
+		mSelfRatioUpdate = False
 		Me.Cursor = Cursors.Default
 	End Sub
 
@@ -746,6 +748,7 @@ Public Class MimeFallBackBrowser
 			Exit Sub
 		End If
 		Me.Cursor = Cursors.WaitCursor
+		mSelfRatioUpdate = True
 		Try
 			Dim lPath As String = CType(cmbFolder.SelectedItem, com.sap.bi.et.common.BexMime.Services.BExMimeFile).FullPath
 			Dim lNode As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = GetPathNode(lPath)
@@ -755,6 +758,7 @@ Public Class MimeFallBackBrowser
 		Catch ex As Exception
 			Log.Trace.Exception(ex, Nothing)
 		End Try
+		mSelfRatioUpdate = False
 		Me.Cursor = Cursors.Default
 	End Sub
 

@@ -35,12 +35,8 @@ Namespace com.sap.bi.et.Communication.RS_MIME_BROWSER
         Public Sub RS_BEX_MIME_GET_FOLDERS_FILES(ByVal i_test As Boolean, ByVal i_path As String, ByRef e_t_files As RSER_X_MIME_URLTable, _
                                                  ByRef e_t_folders As RSER_X_MIME_URLTable, ByRef e_info As String, ByRef e_t_messages As BICS_PROV_T_MESSAGE)
             Dim lFolder As String = LocalPath(i_path)
-            If Not Directory.Exists(lFolder) Then
-                Dim lMessage As New BICS_PROV_MESSAGE
-                lMessage.MSGTY = "E" : lMessage.TEXT = "Folder " & i_path & " does not exist"
-                e_t_messages.Add(lMessage)
-                Exit Sub
-            End If
+            ' A missing folder fails the call, as the server does.
+            If Not Directory.Exists(lFolder) Then Throw New IOException("Folder " & i_path & " does not exist")
             Dim lDirs As String() = Directory.GetDirectories(lFolder)
             Dim lFiles As String() = Directory.GetFiles(lFolder)
             Array.Sort(lDirs, StringComparer.OrdinalIgnoreCase)
