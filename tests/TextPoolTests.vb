@@ -40,7 +40,7 @@ Public Class TextPoolTests
         Assert.Equal("HELLO", lKey)
     End Sub
 
-    ' Job 23: Cancel returns no key and changes nothing; without change rights the grid stays read-only.
+    ' Job 23: Cancel returns no key and changes nothing; without change rights the grid stays read-only; OK on an empty list returns no key.
     <Fact>
     Public Sub CancelChangesNothingAndRightsAreKept()
         Dim lFolder As String = LogOnTo("textpool.txt", cPool)
@@ -56,6 +56,10 @@ Public Class TextPoolTests
         Assert.Equal("", lKey)
         Assert.False(lEditable)
         Assert.Equal(Pool(lFolder), "BEX BEX BYE EN Bye|BEX BEX HELLO EN Hello|REP SALES T1 EN Sales")
+        LogOnTo("textpool.txt", "REP" & vbTab & "SALES" & vbTab & "T1" & vbTab & "EN" & vbTab & "Sales")
+        lKey = Drive(Function() BExdlgTextpoolMaintenance.MaintainBExTextpool(Nothing), _
+                     Sub(f) CType(f, BExdlgTextpoolMaintenance).btnOK.PerformClick())
+        Assert.Equal("", lKey)
     End Sub
 
 End Class

@@ -1,3 +1,4 @@
+Imports com.sap.bi.et.Common.appl
 Imports com.sap.bi.et.Common.trans
 
 Public Class TransportTests
@@ -60,15 +61,17 @@ Public Class TransportTests
         Assert.Equal("ZSALES|Q7BK900002", lSecond.PackageName & "|" & lSecond.Request)
     End Sub
 
-    ' Job 22: one entry per transport layer; the request entered reaches the objects of that layer and package.
+    ' Job 22: one entry per transport layer; the request entered reaches every object of that layer, whatever its package.
     <Fact>
     Public Sub DialogAsksForOneRequestPerLayer()
         Dim lDialog As New BExTransportDialog
         Dim lA1 As BExObjectPackageInfo = Info("Q1", "ZSALES", "", "LAYER_A")
-        Dim lA2 As BExObjectPackageInfo = Info("Q2", "ZSALES", "", "LAYER_A")
+        Dim lA2 As BExObjectPackageInfo = Info("Q2", "ZPKG_TWO", "", "LAYER_A")
         Dim lB As BExObjectPackageInfo = Info("Q3", "ZCOSTS", "", "LAYER_B")
         lDialog.TransportableObjects = Objects(lA1, lA2, lB)
         Dim lEntries As Integer
+        ' The dialog's own check of the objects throws instead of popping up.
+        Log.Trace.UnitTestsMode = True
         Dim lResult As DialogResult = Drive(Function() lDialog.AskForRequests(), _
             Sub(f)
                 Dim lBoxes As New List(Of Control)
@@ -81,6 +84,7 @@ Public Class TransportTests
                 Next
                 FindButton(f, "OK").PerformClick()
             End Sub)
+        Log.Trace.UnitTestsMode = False
         Assert.Equal(DialogResult.OK, lResult)
         Assert.Equal(2, lEntries)
         Assert.Equal("REQ_A|REQ_A|REQ_B", lA1.Request & "|" & lA2.Request & "|" & lB.Request)

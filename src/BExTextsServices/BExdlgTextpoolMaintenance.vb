@@ -21,8 +21,8 @@ Public Class BExdlgTextpoolMaintenance
     Private Sub SetSelectedRowKey()
         Dim idx As Integer = dtgTextpool.CurrentRowIndex
 
-        ' With no current row the index is negative and the selected key becomes empty.
-        If idx >= 0 Then
+        ' With no current row, or no row there, the selected key becomes empty.
+        If idx >= 0 AndAlso idx < dtvTexts.Count Then
             ' CurrentRowIndex indexes the DataView the grid is bound to, so the row is read
             ' through dtvTexts and not through the table.
             Dim vRow As DataRowView = dtvTexts(idx)

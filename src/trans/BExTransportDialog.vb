@@ -45,10 +45,8 @@ Public Class BExTransportDialog
             'save it back to BExTransportableObjects
             For Each ent As BExTransportEntry In htClients.Values
                 For Each packageinfo As BExObjectPackageInfo In mTransportableObjects.Content
-                    ' An object gets the entry's request only if its package also matches the
-                    ' entry's package; others in the same layer keep their old request.
-                    If packageinfo.TransportLayer = ent.PackageInfo.TransportLayer AndAlso _
-                     packageinfo.PackageName = ent.PackageInfo.PackageName Then
+                    ' Every object of the entry's transport layer gets the entry's request.
+                    If packageinfo.TransportLayer = ent.PackageInfo.TransportLayer Then
                         packageinfo.Request = ent.PackageInfo.Request
                     End If
                 Next
