@@ -23,6 +23,7 @@ Public Class DidYouKnowTests
                   lShown.Add(f.Text & "|" & lForm.TextBox1.Text)
                   lForm.btnPrev.PerformClick()
                   lShown.Add(f.Text & "|" & lForm.TextBox1.Text)
+                  Assert.Equal(DialogResult.None, f.DialogResult)
                   lForm.chkDontShow.Checked = True
                   lForm.btnClose.PerformClick()
               End Sub)

@@ -1,6 +1,7 @@
 Imports com.sap.bi.et.Common.BExOH
 Imports com.sap.bi.et.Common.BExObjects
 Imports Syncfusion.Windows.Forms.Tools.XPMenus
+Imports com.sap.bi.et.Communication
 
 Public Class OpenHistoryTests
 
@@ -37,10 +38,10 @@ Public Class OpenHistoryTests
         Next
         Assert.Equal(New String() {"1 Costs (Q_COSTS) open", "2 Sales (Q_SALES)"}, lTexts.ToArray)
         AddHandler BExOpenHistory.SelectOpenEntry, AddressOf Selected
+        Dim lMenu As New MenuItem
         Try
             CType(lBar.Items(1), BarItem).PerformClick()
             Assert.Equal("Q_SALES", mSelected)
-            Dim lMenu As New MenuItem
             BExOpenHistory.SetMenuOH(lMenu)
             Assert.Equal(2, lMenu.MenuItems.Count)
             lMenu.MenuItems(0).PerformClick()
@@ -49,6 +50,32 @@ Public Class OpenHistoryTests
             RemoveHandler BExOpenHistory.SelectOpenEntry, AddressOf Selected
         End Try
         Assert.Equal(2, BExOpenHistory.GetCurrentList().Count)
+        ' A re-opened entry moves to the top of the menu, checked.
+        Threading.Thread.Sleep(20)
+        BExOpenHistory.RecordDocumentOpen("Q_SALES", "Sales", cQuery)
+        Assert.Equal("1 Sales (Q_SALES)", lMenu.MenuItems(0).Text)
+        Assert.True(lMenu.MenuItems(0).Checked)
+        ' A rename without a text keeps the description.
+        BExOpenHistory.RecordDocumentRename("Q_COSTS", "Q_COSTS2", cQuery)
+        Assert.Contains("Costs (Q_COSTS2)", lMenu.MenuItems(0).Text)
+        ' A reset empties the menu.
+        BExOpenHistory.ResetHistory()
+        Assert.Equal(0, lMenu.MenuItems.Count)
+    End Sub
+
+    ' Job 25: a menu set before logon gets the system's stored history at logon, which stays stored.
+    <Fact>
+    Public Sub MenuSetBeforeLogOnGetsTheStoredHistory()
+        RecordSome()
+        CommunicationFactory.LogOff()
+        BExOpenHistory.TestAction(BExOpenHistory.BExOHTestCalls.ReInit)
+        Dim lMenu As New MenuItem
+        BExOpenHistory.SetMenuOH(lMenu)
+        Assert.Equal(0, lMenu.MenuItems.Count)
+        LogOnTo()
+        Assert.Equal(3, lMenu.MenuItems.Count)
+        BExOpenHistory.TestAction(BExOpenHistory.BExOHTestCalls.ReInit)
+        Assert.Equal(3, BExOpenHistory.GetCurrentList().Count)
     End Sub
 
     ' Job 26: the link list shows the entries of one type as links; a click raises SelectOpenEntry.
@@ -66,6 +93,10 @@ Public Class OpenHistoryTests
                 lLinks.Add(CType(lLink, LinkLabel))
             Next
             Assert.Equal(2, lLinks.Count)
+            ' The header stays on top, the rows below it newest first.
+            Assert.Same(lList.pnlHistory, lList.pnlHeaderLIne.Parent)
+            Assert.True(lList.pnlHeaderLIne.Bottom <= lLinks(0).Parent.Top)
+            Assert.True(lLinks.Find(Function(l) l.Text = "Costs (Q_COSTS)").Parent.Top < lLinks.Find(Function(l) l.Text = "Sales (Q_SALES)").Parent.Top)
             Dim lSales As LinkLabel = lLinks.Find(Function(l) l.Text = "Sales (Q_SALES)")
             Raise(lSales, "OnLinkClicked", New LinkLabelLinkClickedEventArgs(lSales.Links(0)))
             Assert.Equal("Q_SALES", mSelected)

@@ -52,7 +52,6 @@ Partial Class FrmBExDidYouKnow
         'btnPrev
         '
         Me.btnPrev.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnPrev.DialogResult = System.Windows.Forms.DialogResult.Yes
         Me.btnPrev.Location = New System.Drawing.Point(176, 8)
         Me.btnPrev.Name = "btnPrev"
         Me.btnPrev.Size = New System.Drawing.Size(72, 24)

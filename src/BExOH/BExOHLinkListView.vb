@@ -64,11 +64,12 @@ Public Class BExOHLinkListView
 #Region "Private methods"
 
     Private Sub ClearPanel()
-        ' Only the child at index 0 survives. Init relies on it staying there when it inserts rows
-        ' at index 1.
+        ' Only the child at index 0 survives, with the header added back last so that it docks on
+        ' top. Init relies on both when it inserts rows at index 1.
         While pnlHistory.Controls.Count > 1
             pnlHistory.Controls.RemoveAt(1)
         End While
+        pnlHistory.Controls.Add(pnlHeaderLIne)
     End Sub
 
     Private Sub WADfrmMDIInitialSelection_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -68,10 +68,10 @@ Namespace BExOH
         '<remarks></remarks>
         '-----------------------------------------------
         Public Shared Sub ResetHistory()
-            ' Clears rows of every log system and saves the empty table. Menus and list views are
-            ' not rebuilt here.
+            ' Clears rows of every log system; the menus and list views are rebuilt and the empty
+            ' table is saved.
             msdtaBExOH.Clear()
-            SaveHistory()
+            AlignMenuOH()
         End Sub
 
         '-----------------------------------------------
@@ -108,7 +108,7 @@ Namespace BExOH
             msdts = New BExOHdtsOpenHistory
 
             ' Without a connection there is no value name to read, so the history starts empty.
-            ' Within this class only TestAction ReInit loads it again.
+            ' A connection change and TestAction ReInit load it again.
             If CommunicationFactory.SAPConnection Is Nothing Then
                 'This happens, if no active connection exists. This is the case, when a BEx/BW Workbench is opened, but 
                 'the BW connection is not yet activated.
@@ -324,6 +324,7 @@ Namespace BExOH
                     lOpenhistorydt.TMSTMP = Date.Now
                     lOpenhistorydt.ISOPEN = True
                     lOpenhistorydt.AcceptChanges()
+                    AlignMenuOH()
                     Exit Sub
                 End If
             Next lOpenhistorydt
@@ -423,10 +424,11 @@ Namespace BExOH
                 If (iOldTechname = lOpenhistorydt.TECHNAME AndAlso iObjecttype = CType(lOpenhistorydt.OBJTYPE, BExObjectType)) Then
                     'EXIT if we find an existing Row and add it with the new Query Name
                     lNewOpenhistorydt = msdtaBExOH.NewdtaBExOHRow
-                    ' When iNewText is empty, DESCRIPTION is left unassigned and the old
-                    ' description is not carried over.
+                    ' When iNewText is empty, the old description is carried over.
                     If iNewText <> String.Empty Then
                         lNewOpenhistorydt.DESCRIPTION = iNewText
+                    Else
+                        lNewOpenhistorydt.DESCRIPTION = lOpenhistorydt.DESCRIPTION
                     End If
                     lNewOpenhistorydt.TECHNAME = iNewTechName
                     lNewOpenhistorydt.TMSTMP = Date.Now
@@ -493,8 +495,10 @@ Namespace BExOH
         '</summary>
         '-----------------------------------------------------
         Private Shared Sub CommunicationFactory_MainConnectionChanged(ByVal iArgs As BExCommunicationEventArgs)
-            ' Menus are rebuilt with the filter for the new connection's log system. The rows are
-            ' not reloaded from the registry.
+            ' The history of the new connection's log system is loaded, then the menus are
+            ' rebuilt with its filter.
+            LoadHistory()
+            InitDataViewMenuOH()
             AlignMenuOH()
         End Sub
 
