@@ -93,31 +93,36 @@ Public Class ControlTests
         Assert.True(lHelped)
     End Sub
 
-    ' Job 10: the prompt box shows the buttons of the style, focused on the default one, and returns the one pressed.
+    ' Job 10: the prompt box shows the caller's title and the buttons of the style, focused on the default one, and
+    ' returns the one pressed; the close box answers Cancel.
     <Fact>
     Public Sub PromptBoxReturnsThePressedButton()
+        LogOnTo("texts.txt", "RSWADWADTEXTS" & vbTab & "M03" & vbTab & "Statusmeldung")
         Dim lButtons As New List(Of String)
         Dim lFocused As String = ""
+        Dim lTitle As String = ""
         Dim lResult As DialogResult = Drive(Function() FrmBExPrompt.PromptBox("Delete the query?", MsgBoxStyle.YesNoCancel, "Confirm"), _
             Sub(f)
                 For Each lControl As Control In f.Controls.Find("pnlButtons", True)(0).Controls
                     If lControl.Visible AndAlso lControl.Name <> "btnHelp" Then lButtons.Add(lControl.Name)
                 Next
                 lFocused = f.ActiveControl.Name
+                lTitle = f.Text
                 FindButton(f, "No").PerformClick()
             End Sub)
         Assert.Equal(DialogResult.No, lResult)
+        Assert.Equal("Confirm", lTitle)
         Assert.Equal("btnYes", lFocused)
         lButtons.Sort()
         Assert.Equal(New String() {"btnCancel", "btnNo", "btnYes"}, lButtons.ToArray)
-        Drive(Function() FrmBExPrompt.PromptBox("Delete ZQ1?", MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Confirm delete"), _
+        lResult = Drive(Function() FrmBExPrompt.PromptBox("Delete ZQ1?", MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2, "Confirm delete"), _
               Sub(f)
                   lFocused = f.ActiveControl.Name
                   f.Close()
               End Sub)
         Assert.Equal("btnNo", lFocused)
+        Assert.Equal(DialogResult.Cancel, lResult)
 
-        Dim lTitle As String = ""
         lResult = Drive(Function() FrmBExPrompt.BexPrompt(New BExSBPromptInfo("Go on?", MsgBoxStyle.OkCancel, "Question")), _
             Sub(f)
                 lTitle = f.Text & "|" & f.Controls.Find("txtMessage", True)(0).Text
@@ -127,7 +132,12 @@ Public Class ControlTests
         Assert.Equal("Question|Go on?", lTitle)
 
         Assert.Equal(DialogResult.OK, FrmBExPrompt.PromptMessage(New BExSBMsg(BExSBMsg.EnumBEXSBState.eDark, "nothing")))
-        Assert.Equal(DialogResult.OK, Drive(Function() FrmBExPrompt.PromptMessage(New BExSBMsg(BExSBMsg.EnumBEXSBState.eWarning, "careful")), Click("OK")))
+        Assert.Equal(DialogResult.OK, Drive(Function() FrmBExPrompt.PromptMessage(New BExSBMsg(BExSBMsg.EnumBEXSBState.eWarning, "careful")), _
+            Sub(f)
+                lTitle = f.Text
+                FindButton(f, "OK").PerformClick()
+            End Sub))
+        Assert.Equal("Statusmeldung", lTitle)
     End Sub
 
     ' Job 13: entered texts go into the history, which a new combo of the same name gets back.

@@ -19,6 +19,7 @@ Public Class FrmBExPrompt
     ''' last one. Close only hides a modal form, so it can be shown again.
     ''' </summary>
     Private Shared mForm As FrmBExPrompt = New FrmBExPrompt()
+    Private Shared mCaption As String = mForm.Text
 
     Private mHLPID As String
 
@@ -72,13 +73,11 @@ Public Class FrmBExPrompt
     End Sub
 
     ''' <summary>
-    ''' Load fires only before the first showing, so these captions are localized once for the
-    ''' shared instance.
+    ''' Load may fire before every showing (on Mono it does), so it localizes the button captions
+    ''' only and leaves the title that the call has set.
     ''' </summary>
     Private Sub FrmBExPrompt_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        mForm.Text = BExTextPool.BWTextReport("RSWADWADTEXTS", "M03", Text)
-        Text = BExTextPool.BWTextReport("RSWADWADTEXTS", "M03", Text)
         btnCancel.Text = BExTextPool.BWTextReport("RSWADWADTEXTS", "002", "Cancel")
         btnOK.Text = BExTextPool.BWTextReport("RSWADWADTEXTS", "001", "OK")
         btnYes.Text = BExTextPool.BWTextReport("RSWADWADTEXTS", "M01", "Yes")
@@ -124,6 +123,7 @@ Public Class FrmBExPrompt
         Dim lParent As IWin32Window
 
         mForm.txtMessage.Text = iMsg.MsgDisplayText
+        mForm.Text = BExTextPool.BWTextReport("RSWADWADTEXTS", "M03", mCaption)
 
         'hi-jack buttons according to passed style
         mForm.SetButtons(MsgBoxStyle.OkOnly)
@@ -186,6 +186,8 @@ Public Class FrmBExPrompt
     Private Sub SetButtons(ByVal iStyle As MsgBoxStyle)
 
         SuspendLayout()
+        ' The shared form keeps the last call's answer; closing the window must answer Cancel.
+        DialogResult = DialogResult.None
 
         'set buttons
         pnlButtons.Controls.Remove(btnOne)
