@@ -39,7 +39,16 @@ Public Module TestHelpers
         Dim lError As Exception = Nothing
         Dim lTimer As New Timer
         lTimer.Interval = 100
+        Dim lGiveUp As Date = Now.AddSeconds(30)
         AddHandler lTimer.Tick, Sub()
+                                    ' A window that no action closes would hang the run: close it and fail.
+                                    If Now > lGiveUp Then
+                                        For Each lOpenForm As Form In New ArrayList(Application.OpenForms)
+                                            If Not lOpenForm.Modal Then Continue For
+                                            If lError Is Nothing Then lError = New TimeoutException("A window stayed open: " & lOpenForm.Text)
+                                            lOpenForm.Close()
+                                        Next
+                                    End If
                                     If lQueue.Count = 0 Then Exit Sub
                                     Dim lOpen As FormCollection = Application.OpenForms
                                     If lOpen.Count = 0 Then Exit Sub
