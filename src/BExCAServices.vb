@@ -278,13 +278,13 @@ Public Class BExCAServices
                     'by a ';' Character, i.e. the string does not contain a number_entity value
                     ' -> update the last position marker
 
-                    'subString until the last "&#" character sequence
-                    If lBeginSequencePos - lLastPos > 0 Then
-                        sbuf.Write(source.Substring(lLastPos, lBeginSequencePos - lLastPos))
+                    'subString until the scan position, the invalid sequence included
+                    If lscanPos - lLastPos > 0 Then
+                        sbuf.Write(source.Substring(lLastPos, lscanPos - lLastPos))
                     End If
 
                     'update LastPosition marker
-                    lLastPos = lscanPos + 1
+                    lLastPos = lscanPos
 
                 End If
 
@@ -325,13 +325,13 @@ Public Class BExCAServices
                     'by a ';' Character, i.e. the string does not contain a number_entity value
                     ' -> update the last position marker
 
-                    'subString until the last "&#" character sequence
-                    If lBeginSequencePos - lLastPos > 0 Then
-                        sbuf.Write(source.Substring(lLastPos, lBeginSequencePos - lLastPos))
+                    'subString until the scan position, the invalid sequence included
+                    If lscanPos - lLastPos > 0 Then
+                        sbuf.Write(source.Substring(lLastPos, lscanPos - lLastPos))
                     End If
 
                     'update LastPosition marker
-                    lLastPos = lscanPos + 1
+                    lLastPos = lscanPos
 
                 End If
             End If

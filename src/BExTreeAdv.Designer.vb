@@ -19,7 +19,7 @@ Partial Class BExTreeAdv
         Me.oLabel = New System.Windows.Forms.Label
         Me.oOk = New System.Windows.Forms.Button
         Me.oCancel = New System.Windows.Forms.Button
-        Me.SuspendLayout()
+        Me.oForm.SuspendLayout()
 
         Me.oSearch.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.oSearch.Location = New System.Drawing.Point(8, 24)

@@ -115,10 +115,10 @@ Public Class BExTreeAdv
 
     ''' <summary>
     ''' The flag is used once: any expand or collapse clears it, so only the toggle that comes right
-    ''' after the flagged double-click is cancelled.
+    ''' after the flagged double-click is cancelled. A cancel set by a handler is kept.
     ''' </summary>
     Private Sub ProcessAutoExpandCollapse(ByVal e As TreeViewAdvCancelableNodeEventArgs)
-        e.Cancel = mSuppressAutoExpandCollapse
+        e.Cancel = e.Cancel OrElse mSuppressAutoExpandCollapse
         mSuppressAutoExpandCollapse = False
     End Sub
 

@@ -17,6 +17,7 @@ Public Class ControlTests
             BExSBMgr.SetStatusBar(BExSBMsg.EnumBEXSBState.eWarning, "Saved" & vbCrLf & "3 rows")
             Assert.Equal("Saved; 3 rows", lBar.pnlText.Text)
             Assert.Equal("Q7B", lBar.pnlSystem.Text)
+            Assert.Equal("E1(CL)", New BExSBMsg(BExSBMsg.EnumBEXSBState.eErronous Or BExSBMsg.EnumBEXSBState.eTemporary, "x", "CL", "1").MsgNumberText)
             BExSBMgr.SetFocusOnSB()
             Assert.True(lBar.pnlText.Focused)
             Dim lPrompted As String = ""
@@ -138,6 +139,8 @@ Public Class ControlTests
                 FindButton(f, "OK").PerformClick()
             End Sub))
         Assert.Equal("Statusmeldung", lTitle)
+        ' Styles without buttons of their own show OK and Cancel.
+        Assert.Equal(DialogResult.Cancel, Drive(Function() FrmBExPrompt.PromptBox("Retry?", MsgBoxStyle.RetryCancel, "Retry"), Click("Cancel")))
     End Sub
 
     ' Job 13: entered texts go into the history, which a new combo of the same name gets back.
@@ -190,6 +193,11 @@ Public Class ControlTests
 
     Private Class SearchableTree
         Inherits BExTreeAdv
+        Public KeepCollapsed As Boolean
+        Protected Overrides Sub OnBeforeExpand(ByVal e As TreeViewAdvCancelableNodeEventArgs)
+            e.Cancel = KeepCollapsed
+            MyBase.OnBeforeExpand(e)
+        End Sub
         Public Sub Press(ByVal iKeys As Keys)
             OnKeyDown(New KeyEventArgs(iKeys))
         End Sub
@@ -209,6 +217,11 @@ Public Class ControlTests
         lTree.Nodes.Add(New TreeNodeAdv("Workbooks"))
         Dim lForm As Form = Host(lTree)
         Try
+            ' A handler that cancels the expand is obeyed.
+            lTree.KeepCollapsed = True
+            lQueries.Expand()
+            Assert.False(lQueries.Expanded)
+            lTree.KeepCollapsed = False
             Drive(Sub() lTree.Press(Keys.Control Or Keys.F), _
                   Sub(f)
                       f.Controls.Find("oSearch", True)(0).Text = "Sales"

@@ -38,6 +38,10 @@ Public Class MessageTests
                   FindButton(f, "OK").PerformClick()
               End Sub)
         Assert.False(lTicked)
+        ' Without the flag box, OK leaves the user setting alone.
+        CommunicationFactory.BExUserSettings.DisplayMessagesAutomatically = True
+        Drive(Sub() BExMessageGlobal.BExMsgBox(lMessages), Click("OK"))
+        Assert.True(CommunicationFactory.BExUserSettings.DisplayMessagesAutomatically)
     End Sub
 
     ' Job 1: a double-click writes the message's long text to an HTML file and opens it in the browser.

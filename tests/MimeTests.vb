@@ -5,11 +5,12 @@ Imports com.sap.bi.et.Common.appl
 
 Public Class MimeTests
 
-    ''' <summary>A repository with two images in /sap/bw/Customer and one in /sap/bw/Customer/Logos.</summary>
+    ''' <summary>A repository with two images in /sap/bw/Customer and one in /sap/bw/Customer/Logos, beside ALogos.</summary>
     Private Shared Function LogOnToRepository() As String
         Dim lFolder As String = LogOnTo()
         Dim lCustomer As String = Path.Combine(lFolder, "sap", "bw", "Customer")
         Directory.CreateDirectory(Path.Combine(lCustomer, "Logos"))
+        Directory.CreateDirectory(Path.Combine(lCustomer, "ALogos"))
         SaveImage(Path.Combine(lCustomer, "banner.png"), 40, 20, Drawing.Imaging.ImageFormat.Png)
         SaveImage(Path.Combine(lCustomer, "dot.gif"), 8, 8, Drawing.Imaging.ImageFormat.Gif)
         SaveImage(Path.Combine(lCustomer, "Logos", "logo.png"), 600, 300, Drawing.Imaging.ImageFormat.Png)
@@ -53,7 +54,7 @@ Public Class MimeTests
         Dim lResult As DialogResult = Drive(Function() lBrowser.ShowDialog(), _
             Sub(f)
                 Dim lList As ListView = CType(f.Controls.Find("lstMimes", True)(0), ListView)
-                lSeen.Add(Items(lList))
+                lSeen.Add(CObj(f.Controls.Find("trvFolders", True)(0)).SelectedNode.Text & ": " & Items(lList))
                 CType(f.Controls.Find("btnUp", True)(0), Button).PerformClick()
                 lSeen.Add(Items(lList))
                 Choose(lList, "Logos")
@@ -64,7 +65,7 @@ Public Class MimeTests
                 lSeen.Add(f.Controls.Find("lblWidthxHeight", True)(0).Text)
                 FindButton(f, "Insert").PerformClick()
             End Sub)
-        Assert.Equal(New String() {"Old,logo", "Logos,banner,dot", "Old,logo", "40 x 20"}, lSeen.ToArray)
+        Assert.Equal(New String() {"Logos: Old,logo", "ALogos,Logos,banner,dot", "Old,logo", "40 x 20"}, lSeen.ToArray)
         Assert.Equal(DialogResult.OK, lResult)
         Assert.Equal("/sap/bw/Customer/banner.png", lBrowser.SelectedImage.FullPath)
         Assert.Equal(40, lBrowser.SelectedImage.Image.Width)
@@ -83,7 +84,7 @@ Public Class MimeTests
         Finally
             Log.Trace.UnitTestsMode = False
         End Try
-        Assert.Equal("Logos,banner,dot", lListed)
+        Assert.Equal("ALogos,Logos,banner,dot", lListed)
     End Sub
 
     Private Shared Function Details(ByVal iList As ListView) As String
@@ -125,7 +126,7 @@ Public Class MimeTests
                 Choose(lList, "banner.png")
                 CType(f.Controls.Find("btnOKOriginal", True)(0), Button).PerformClick()
             End Sub)
-        Assert.Equal(New String() {"Logos N/A,banner.png N/A,dot.gif N/A", "Old N/A,logo.png N/A", "Logos N/A,banner.png 40 x 20,dot.gif 8 x 8", "Customer: Logos,banner.png,dot.gif"}, lSeen.ToArray)
+        Assert.Equal(New String() {"ALogos N/A,Logos N/A,banner.png N/A,dot.gif N/A", "Old N/A,logo.png N/A", "ALogos N/A,Logos N/A,banner.png 40 x 20,dot.gif 8 x 8", "Customer: ALogos,Logos,banner.png,dot.gif"}, lSeen.ToArray)
         Assert.Equal(DialogResult.OK, lResult)
         Assert.Equal("/sap/bw/Customer/banner.png", lBrowser.SelectedImage.FullPath)
         Assert.Equal(40, lBrowser.SelectedImage.CurrentWidth)
@@ -142,6 +143,17 @@ Public Class MimeTests
               End Sub, _
               Sub(f) f.Close())
         Assert.Contains("'/sap/bw/Customer/Nowhere' was not found", lReported)
+        ' Without a repository the picker says so once.
+        LogOnTo()
+        Dim lEmpty As New tools.MimeFallBackBrowser
+        lEmpty.Path = "/sap/bw/Customer"
+        Drive(Sub() lEmpty.Init(), _
+              Sub(f)
+                  lReported = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                  f.Close()
+              End Sub, _
+              Sub(f) f.Close())
+        Assert.Contains("'/sap/bw' was not found", lReported)
     End Sub
 
     ' Job 20: folders, files and images from the server; an image dumped to a file.
@@ -150,11 +162,12 @@ Public Class MimeTests
         LogOnToRepository()
         Dim lFolders As New ArrayList, lFiles As New ArrayList
         Assert.True(Services.GetFolders("bwmimerep:/sap/bw/mime/Customer/", lFolders, lFiles))
-        Assert.Equal("/sap/bw/Customer/Logos", CType(lFolders(0), Services.BExMimeFile).FullPath)
+        Assert.Equal("/sap/bw/Customer/Logos", CType(lFolders(1), Services.BExMimeFile).FullPath)
         Assert.Equal("image/gif", CType(lFiles(1), Services.BExMimeFile).Type)
         Dim lLogo As Services.BExMimeFile = Services.GetBExMimeFile("/sap/bw/Customer/Logos/logo.png")
         Assert.Equal(New Size(600, 300), lLogo.Image.Size)
-        Dim lBoth As Services.BExMimeFileList = Services.GetBexMimeFiles(New ArrayList(New String() {"/SAP/BW/Customer/banner.png", "/sap/bw/Customer/dot.gif"}))
+        ' One batch call: the server's message on the missing file is shown once.
+        Dim lBoth As Services.BExMimeFileList = Drive(Function() Services.GetBexMimeFiles(New ArrayList(New String() {"/SAP/BW/Customer/banner.png", "/sap/bw/Customer/dot.gif", "/sap/bw/Customer/none.gif"})), Sub(f) f.Close())
         Assert.Equal(2, lBoth.Count)
         Assert.Equal(8, lBoth.GetImage("/sap/bw/Customer/dot.gif").Image.Width)
         Dim lTarget As String = Path.Combine(Path.GetTempPath(), "bexdump_" & Guid.NewGuid.ToString("N"))
@@ -163,6 +176,7 @@ Public Class MimeTests
             Assert.Equal(600, lDumped.Width)
         End Using
         Assert.Equal("/sap/bw/", Services.PrepareMimePath("/elsewhere/x.gif"))
+        Assert.Equal("/sap/bw/Customer", Services.PrepareMimePath("/sap/bw/mime/Customer"))
     End Sub
 
 End Class

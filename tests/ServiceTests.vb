@@ -116,6 +116,7 @@ Public Class ServiceTests
 
         Assert.Equal("Gr&#252;&#223;e", BExCAServices.StringUCEntityEncodeIfNecessary("Grüße"))
         Assert.Equal("Grüße", BExCAServices.StringUCEntityDecodeIfNecessary("Gr&#252;&#xDF;e"))
+        Assert.Equal("&#x;1 &#12a &#", BExCAServices.StringUCEntityDecodeIfNecessary("&#x;1 &#12a &#"))
         Assert.Equal("Today", BExCAServices.BExCATextServices.NiceDeltaDayString(Now))
         Assert.Equal("Yesterday", BExCAServices.BExCATextServices.NiceDeltaDayString(Now.Date.AddDays(-1).AddHours(1)))
         Assert.Equal(New Date(2020, 3, 4).ToShortDateString, BExCAServices.BExCATextServices.NiceDeltaDayString(New Date(2020, 3, 4)))

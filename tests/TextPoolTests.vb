@@ -32,10 +32,16 @@ Public Class TextPoolTests
                 lNew.TEXT = "Welcome"
                 lNew.LANGU = "EN"
                 lTexts.AddDTABEXTEXTPOOLRow(lNew)
+                ' A save that fails at the server keeps the changes in edit mode.
+                Dim lSystem As String = Path.Combine(lFolder, "system.txt")
+                File.Move(lSystem, lSystem & ".off")
+                lDialog.btnEditSave.PerformClick()
+                Assert.False(lDialog.dtgTextpool.ReadOnly)
+                File.Move(lSystem & ".off", lSystem)
                 lDialog.btnEditSave.PerformClick()
                 lDialog.dtgTextpool.CurrentRowIndex = 0
                 lDialog.btnOK.PerformClick()
-            End Sub)
+            End Sub, Sub(f) f.Close())
         Assert.Equal("BEX BEX HELLO EN Hello again|BEX BEX WELCOME EN Welcome|REP SALES T1 EN Sales", Pool(lFolder))
         Assert.Equal("HELLO", lKey)
     End Sub

@@ -40,9 +40,9 @@ Public Class TransportTests
         Assert.Equal(BExTransportServices.TransportValidationResult.REQUESTS_REQUIRED, BExTransportServices.ValidateTransport(Objects(lNoRequest)))
         Assert.True(lNoRequest.isRequestRequired)
         Dim lNameless As BExObjectPackageInfo = Info("", "ZSALES", "Q7BK900001")
-        Dim lResult As BExTransportServices.TransportValidationResult = _
-            Drive(Function() BExTransportServices.ValidateTransport(Objects(lNameless)), Sub(f) f.Close())
-        Assert.Equal(BExTransportServices.TransportValidationResult.TRANSPORT_INCORRECT, lResult)
+        Dim lResult As BExTransportableObjects.ValidationResult = _
+            Drive(Function() Objects(lNameless).RunValidation(), Sub(f) f.Close(), Sub(f) f.Close())
+        Assert.Equal(BExTransportableObjects.ValidationResult.INCORRECT, lResult)
     End Sub
 
     ' Job 22: the dialog asks for package and request and writes them onto all objects.
@@ -81,6 +81,7 @@ Public Class TransportTests
                 lEntries = lBoxes.Count
                 For Each lBox As Control In lBoxes
                     lBox.Text = If(CType(lBox.Parent.Parent, BExTransportEntry).PackageInfo Is lB, "REQ_B", "REQ_A")
+                    lBox.Parent.Controls("txtPackage").Text &= "2"
                 Next
                 FindButton(f, "OK").PerformClick()
             End Sub)
@@ -88,6 +89,7 @@ Public Class TransportTests
         Assert.Equal(DialogResult.OK, lResult)
         Assert.Equal(2, lEntries)
         Assert.Equal("REQ_A|REQ_A|REQ_B", lA1.Request & "|" & lA2.Request & "|" & lB.Request)
+        Assert.Equal("ZSALES2|ZPKG_TWO|ZCOSTS2", lA1.PackageName & "|" & lA2.PackageName & "|" & lB.PackageName)
     End Sub
 
 End Class

@@ -146,6 +146,7 @@ Namespace BExControls
             If com.sap.bi.et.Communication.CommunicationFactory.Connected Or iAllowConnectDisconnect Then
                 Dim frm As New BExSystemProperties(iAllowConnectDisconnect, iLogonWithGUI, iDebugLevel)
                 frm.ShowDialog()
+                frm.Dispose()
             Else
                 MsgBox(BExCAControlsTexts.YouAreNotConnected, MsgBoxStyle.OkOnly, BExCAControlsTexts.YourConnectionParametersAreAsFollows)
             End If
@@ -177,6 +178,7 @@ Namespace BExControls
         Private Sub pcbTechnicalNames_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pcbTechnicalNames.Click
             Dim frm As New BExFrmSysInfo
             frm.ShowDialog(Me)
+            frm.Dispose()
         End Sub
         Private Sub btnTechnicalNames_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTechnicalNames.Click
             ' The picture click handler ignores its sender and arguments, so Nothing is passed for

@@ -101,6 +101,7 @@ Namespace BExDidYouKnow
                 tForm.Show()
             Else
                 tForm.ShowDialog()
+                tForm.Dispose()
             End If
 
         End Sub

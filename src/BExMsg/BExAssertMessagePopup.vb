@@ -57,6 +57,7 @@ Public Class BExAssertMessagePopup
         ' lnkAtt2 is hidden whenever mLog2 is Nothing, even if DisplaySecondLink is True.
         lform.InitializeError(lErrorID, lErrorMessage, lDetailedErrorMessage)
         lform.ShowDialog()
+        lform.Dispose()
     End Sub
 
     Private Sub InitializeError(ByVal lErrorID As String, ByVal lErrorMessage As String, _

@@ -70,9 +70,9 @@ Partial Friend Class BExMessagePopup
     ''' </summary>
     ''' -----------------------------------------------------------------------------
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
-        ' The checkbox state is stored only when OK is clicked; closing by the title bar skips
-        ' this.
-        com.sap.bi.et.Communication.CommunicationFactory.BExUserSettings.DisplayMessagesAutomatically = Me.chkShowAutomatically.Checked
+        ' The checkbox state is stored only when OK is clicked and the checkbox is shown; closing
+        ' by the title bar skips this.
+        If Me.chkShowAutomatically.Visible Then com.sap.bi.et.Communication.CommunicationFactory.BExUserSettings.DisplayMessagesAutomatically = Me.chkShowAutomatically.Checked
     End Sub
 
     ''' -----------------------------------------------------------------------------

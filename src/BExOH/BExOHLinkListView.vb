@@ -67,7 +67,9 @@ Public Class BExOHLinkListView
         ' Only the child at index 0 survives, with the header added back last so that it docks on
         ' top. Init relies on both when it inserts rows at index 1.
         While pnlHistory.Controls.Count > 1
+            Dim lOld As Control = pnlHistory.Controls(1)
             pnlHistory.Controls.RemoveAt(1)
+            If lOld IsNot pnlHeaderLIne Then lOld.Dispose()
         End While
         pnlHistory.Controls.Add(pnlHeaderLIne)
     End Sub

@@ -386,11 +386,9 @@ Namespace BExOH
 
             For Each lOpenhistorydt In msdtaBExOH.Rows
                 If iTechName = lOpenhistorydt.TECHNAME AndAlso iObjecttype = CType(lOpenhistorydt.OBJTYPE, BExObjectType) Then
-                    'EXIT if we find the Row and then remove it
+                    'collect the Row and remove it after the loop
+                    ' Matching here ignores the log system, so rows of every system are removed.
                     lRemList.Add(lOpenhistorydt)
-                    ' Exit For stops at the first match, so only one row is removed. Matching here
-                    ' ignores the log system, so that row may belong to any system.
-                    Exit For
                 End If
             Next lOpenhistorydt
 
@@ -438,7 +436,9 @@ Namespace BExOH
                     lNewOpenhistorydt.LOGSYSTEMNAME = lOpenhistorydt.LOGSYSTEMNAME
                     msdtaBExOH.AdddtaBExOHRow(lNewOpenhistorydt)
                     lNewOpenhistorydt.AcceptChanges()
-                    ' Only the first matching row is copied, whichever log system it belongs to.
+                    ' The new row replaces the old one. Only the first matching row is renamed,
+                    ' whichever log system it belongs to.
+                    msdtaBExOH.Rows.Remove(lOpenhistorydt)
                     Exit For
                 End If
             Next lOpenhistorydt

@@ -53,8 +53,8 @@ Namespace BExSB
 
         Public ReadOnly Property StateChar() As String
             Get
-                ' Compared without eTypeMask, so a state carrying eTemporary falls to Case Else.
-                Select Case fState
+                ' Compared with eTypeMask, so a flag such as eTemporary does not hide the type.
+                Select Case fState And EnumBEXSBState.eTypeMask
                     Case EnumBEXSBState.eDark
                         Return "S"
                     Case EnumBEXSBState.eErronous, EnumBEXSBState.eCritical
@@ -72,7 +72,7 @@ Namespace BExSB
         End Property
         Public ReadOnly Property MsgIconIndex() As Integer
             Get
-                Select Case fState
+                Select Case fState And EnumBEXSBState.eTypeMask
                     Case EnumBEXSBState.eDark
                         Return BExIcons.ICON_MESSAGE_QUESTION_SMALL
                     Case EnumBEXSBState.eErronous, EnumBEXSBState.eCritical
@@ -124,9 +124,9 @@ Namespace BExSB
                 Case EnumBEXSBFocusBehaviour.NoFocus
                     Return False
                 Case EnumBEXSBFocusBehaviour.Default_FocusOnECA
-                    ' fState is compared unmasked here too, so a focus-worthy type with a flag set
-                    ' gets no default focus.
-                    Select Case fState
+                    ' fState is masked here too, so a focus-worthy type keeps its default focus
+                    ' when a flag is set.
+                    Select Case fState And EnumBEXSBState.eTypeMask
                         Case EnumBEXSBState.eCritical, EnumBEXSBState.eErronous, EnumBEXSBState.eWarning, EnumBEXSBState.eAbend
                             Return True
                         Case Else

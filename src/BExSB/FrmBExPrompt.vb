@@ -156,7 +156,7 @@ Public Class FrmBExPrompt
 
 
         If iParent IsNot Nothing Then
-            mForm.StartPosition = FormStartPosition.CenterScreen
+            mForm.StartPosition = FormStartPosition.CenterParent
             lParent = iParent
 
             Return mForm.ShowDialog(lParent)
@@ -217,11 +217,13 @@ Public Class FrmBExPrompt
         pnlButtons.Controls.Remove(btnOK)
 
 
-        ' Only OkOnly, OkCancel, YesNo and YesNoCancel assign btnOne.
+        ' OkOnly, OkCancel, YesNo and YesNoCancel have buttons of their own; the other styles
+        ' (RetryCancel, AbortRetryIgnore) show OK and Cancel.
         If (iStyle And cStyleButtons) = MsgBoxStyle.OkOnly Then btnOne = btnOK
         If (iStyle And cStyleButtons) = MsgBoxStyle.OkCancel Then btnOne = btnOK : btnTwo = btnCancel
         If (iStyle And cStyleButtons) = MsgBoxStyle.YesNo Then btnOne = btnYes : btnTwo = btnNo
         If (iStyle And cStyleButtons) = MsgBoxStyle.YesNoCancel Then btnOne = btnYes : btnTwo = btnNo : btnThree = btnCancel
+        If btnOne Is Nothing Then btnOne = btnOK : btnTwo = btnCancel
 
         AcceptButton = btnOne
         CancelButton = btnCancel

@@ -114,8 +114,9 @@ Public Class BExdlgTextpoolMaintenance
                 Dim lValid As Boolean = False
                 ' The comparison is exact and case-sensitive, so "en" is rejected while "EN"
                 ' passes.
+                ' An empty language passes; the save fills in the logon language.
                 For Each l As String In Me.Languages
-                    If l = lRow.LANGU Then
+                    If l = lRow.LANGU OrElse lRow.LANGU = String.Empty Then
                         lValid = True
                         Exit For
                     End If
@@ -199,8 +200,8 @@ Public Class BExdlgTextpoolMaintenance
                 ' same language both become "ABC". On a duplicate, edit mode stays on and nothing
                 ' is sent.
                 If KeysUnique() Then
-                    ' Edit mode ends and the grid becomes read-only before the server call, so a
-                    ' failing call still leaves the dialog in read mode.
+                    ' Edit mode ends and the grid becomes read-only before the server call; a
+                    ' failing call turns edit mode on again, so the changes can be saved again.
                     Me.mIsEditing = False
                     dtgTextpool.ReadOnly = True
                     lTextFieldTable = Nothing
@@ -209,8 +210,12 @@ Public Class BExdlgTextpoolMaintenance
                     Try
                         com.sap.bi.et.Communication.CommunicationFactory.RSWAD.RSBEX_TEXTS_SET(lProd, lRepname, lWorkb, lSubrc, iTextTable, lTextFieldTable, lReturn)
                     Catch ex As Exception
-                        BExCATerminalIllness.processFatalMessages(lReturn, lSubrc, lRepname, "RSBEX_TEXTS_GET")
+                        Me.mIsEditing = True
+                        dtgTextpool.ReadOnly = False
+                        MsgBox(ex.Message, MsgBoxStyle.Critical, WADR3Text.WADText("230", "BEx Texts Maintenance"))
+                        Exit Sub
                     End Try
+                    BExCATerminalIllness.processFatalMessages(lReturn, lSubrc, lRepname, "RSBEX_TEXTS_SET")
                     btnEditSave.Text = WADR3Text.WADText("M20", "Edit Mode")
                 End If
             End If
@@ -371,6 +376,7 @@ Public Class BExdlgTextpoolMaintenance
         If lCTTextMaintenance.ShowDialog(iParentForm) = DialogResult.OK Then
             lResult = lCTTextMaintenance.SelectedKey
         End If
+        lCTTextMaintenance.Dispose()
 
         ' The shared cache is reloaded from the server after the dialog closes, whatever the
         ' result, so DTABEXTexts reflects anything saved.

@@ -298,7 +298,7 @@ Namespace BExTextsServices
             MyBase.Columns.Add(Me.columnKEY_N_TEXT)
             ' The default is a two-character string of double quotes, not an empty string. KEY and
             ' TEXT have no default and start as DBNull.
-            Me.columnLANGU.DefaultValue = CStr("""""")
+            Me.columnLANGU.DefaultValue = CStr("")
             Me.columnKEY_N_TEXT.DefaultValue = CStr("""""")
         End Sub
 

@@ -82,15 +82,15 @@ Partial Public Class Browser
 			'in case the initial path is a file name, we store the file name and skip to the path
 			If Path.Substring(Path.LastIndexOf("/")).IndexOf(".") <> -1 Then
 				' The last segment counts as a file name when it contains a dot, e.g.
-				' "/sap/bw/mime/logo.gif" gives lFileName "logo.gif" and Path "/sap/bw/mime/". A
-				' dotted folder name is split off the same way.
+				' "/sap/bw/Customer/logo.gif" gives lFileName "logo.gif" and Path "/sap/bw/Customer/".
+				' A dotted folder name is split off the same way.
 				lFileName = Path.Substring(Path.LastIndexOf("/") + 1)
 				Path = Path.Substring(0, Path.LastIndexOf("/") + 1)
 			End If
 
 			' Loading starts with the first two segments and adds one per level. For
-			' "/sap/bw/mime/x" it asks for "/sap/bw", then "/sap/bw/mime", then "/sap/bw/mime/x",
-			' building the tree level by level.
+			' "/sap/bw/Customer/x" it asks for "/sap/bw", then "/sap/bw/Customer", then
+			' "/sap/bw/Customer/x", building the tree level by level.
 			LoadPathRecursive(Path, 2)
 
 			' Must run after LoadPathRecursive, because FillList shows whatever mFolderArray and
@@ -136,7 +136,7 @@ Partial Public Class Browser
 		' lCorrectIndex counts the empty segments before the first name (one for a leading "/").
 		' Tag rebuilding never goes below it.
 		Dim lCorrectIndex As Integer = 0
-		While lPathSplit.Length >= i And lPathSplit(i) = ""
+		While lPathSplit.Length > i AndAlso lPathSplit(i) = ""
 			i += 1
 			lCorrectIndex += 1
 		End While
@@ -329,7 +329,7 @@ Partial Public Class Browser
 		'skip ''
 		Dim i As Integer = 0
 		Dim lCorrectIndex As Integer = 0
-		While lPathSplit.Length >= i And lPathSplit(i) = ""
+		While lPathSplit.Length > i AndAlso lPathSplit(i) = ""
 			i += 1
 			lCorrectIndex += 1
 		End While
@@ -342,8 +342,8 @@ Partial Public Class Browser
 
 		'search in toplevel for ./startnodes
 		For Each mTopNode As TreeNodeAdv In trvFolders.Nodes
-			' Top nodes are matched by the end of their Tag, not by full path.
-			If CStr(mTopNode.Tag).EndsWith(lPathSplit(i) & "/") Then
+			' Top nodes are matched by the last name of their Tag, not by full path.
+			If CStr(mTopNode.Tag).EndsWith("/" & lPathSplit(i) & "/") Then
 				CreatePathNode(mTopNode, lPathSplit, i + 1, lCorrectIndex)
 				Return
 			End If
@@ -392,7 +392,7 @@ Partial Public Class Browser
 
 		'search for child with folder name, if found do same again with next path item
 		For Each lNode2 As TreeNodeAdv In lNode.Nodes
-			If CStr(lNode2.Tag).EndsWith(lPathSplit(lIndex) & "/") Then
+			If CStr(lNode2.Tag).EndsWith("/" & lPathSplit(lIndex) & "/") Then
 				'go on with next path item on next stack
 				CreatePathNode(lNode2, lPathSplit, lIndex + 1, lMinimumIndex)
 				Return
@@ -405,17 +405,17 @@ Partial Public Class Browser
 		lNode.Nodes.Add(lNewNode)
 
 		'fill node
-		lNode.Tag = ""
+		lNewNode.Tag = ""
 		'fill in stack of path elements
 		For j As Integer = lIndex To lMinimumIndex Step -1
-			lNode.Tag = lPathSplit(j) & "/" & CStr(lNode.Tag)
+			lNewNode.Tag = lPathSplit(j) & "/" & CStr(lNewNode.Tag)
 		Next
 
-		lNode.Tag = "/" & CStr(lNode.Tag)
+		lNewNode.Tag = "/" & CStr(lNewNode.Tag)
 
-		lNode.OpenImgIndex = 43 ' ImageHelper.tree_folder_closed
-		lNode.ClosedImgIndex = 43 ' ImageHelper.tree_folder_closed
-		lNode.NoChildrenImgIndex = 43 ' ImageHelper.tree_folder_closed
+		lNewNode.OpenImgIndex = 43 ' ImageHelper.tree_folder_closed
+		lNewNode.ClosedImgIndex = 43 ' ImageHelper.tree_folder_closed
+		lNewNode.NoChildrenImgIndex = 43 ' ImageHelper.tree_folder_closed
 
 		lNewNode.Expand()
 
@@ -435,7 +435,7 @@ Partial Public Class Browser
 		'skip ''
 		Dim i As Integer = 0
 		Dim lCorrectIndex As Integer = 0
-		While lPathSplit.Length >= i And lPathSplit(i) = ""
+		While lPathSplit.Length > i AndAlso lPathSplit(i) = ""
 			i += 1
 			lCorrectIndex += 1
 		End While
@@ -447,8 +447,9 @@ Partial Public Class Browser
 
 		'search for child with folder name, if found do same again with next path item
 		For Each lTopNode As TreeNodeAdv In trvFolders.Nodes
-			' Folder tags end with "/" and file tags do not, so both endings are accepted.
-			If CStr(lTopNode.Tag).EndsWith(lPathSplit(i) & "/") OrElse CStr(lTopNode.Tag).EndsWith(lPathSplit(i)) Then
+			' Folder tags end with "/" and file tags do not, so both endings are accepted. The name
+			' must be whole, so "Logos" does not match ".../ALogos/".
+			If CStr(lTopNode.Tag).EndsWith("/" & lPathSplit(i) & "/") OrElse CStr(lTopNode.Tag).EndsWith("/" & lPathSplit(i)) Then
 				'go on with next path item on next stack
 				Return GetPathNode(lTopNode, lPathSplit, i + 1)
 			End If
@@ -467,7 +468,7 @@ Partial Public Class Browser
 
 		'search for child with folder name, if found do same again with next path item
 		For Each lTopNode As TreeNodeAdv In lNode.Nodes
-			If CStr(lTopNode.Tag).EndsWith(lPathSplit(lIndex) & "/") OrElse CStr(lTopNode.Tag).EndsWith(lPathSplit(lIndex)) Then
+			If CStr(lTopNode.Tag).EndsWith("/" & lPathSplit(lIndex) & "/") OrElse CStr(lTopNode.Tag).EndsWith("/" & lPathSplit(lIndex)) Then
 				'go on with next path item on next stack
 				Return GetPathNode(lTopNode, lPathSplit, lIndex + 1)
 			End If

@@ -363,6 +363,8 @@ Namespace BexMime
 
                     ' Centering drawing
                     imageGraphics.DrawImage(fitToImage, CInt((lMaxWidth - fitToImage.Width) / 2), CInt((lMaxHeight - fitToImage.Height) / 2), fitToImage.Width, fitToImage.Height)
+                    imageGraphics.Dispose()
+                    fitToImage.Dispose()
                     Return newImage
                 Else
 
@@ -437,7 +439,7 @@ Namespace BexMime
             End If
             ' routine kann eleminiert werden sobald "/sap/bw/mime" darf nicht in aufrufer stehen ..
             If path.ToLower.StartsWith("/sap/bw/mime") Then
-                path = "/sap/bw" & path.Substring("/sap/bw".Length)
+                path = "/sap/bw" & path.Substring("/sap/bw/mime".Length)
             End If
 
             If path.ToLower.StartsWith("bwmimerep:/") Then
@@ -588,14 +590,15 @@ Namespace BexMime
                             ' Chunks arrive as 255-byte rows. Full rows are copied while at least
                             ' 255 bytes of room remain, and the last row copies only the rest. For
                             ' example, Length 600 copies rows at offsets 0 and 255, then 90 bytes
-                            ' at offset 510. Reading stops at the first row whose LOIO differs.
+                            ' at offset 510. Rows of other images before these are passed over, and
+                            ' reading stops at the first row whose LOIO differs after them.
                             If byteToWrite <= returnFile.Length - 255 Then
                                 lData.DATA.CopyTo(allBytes, byteToWrite)
                                 byteToWrite += 255
                             Else
                                 System.Array.Copy(lData.DATA, 0, allBytes, byteToWrite, returnFile.Length - byteToWrite)
                             End If
-                        Else
+                        ElseIf byteToWrite > 0 Then
                             Exit For
                         End If
                     Next

@@ -167,8 +167,9 @@ Friend Class frmUseList
             Exit Sub
         End If
 
-        ' Empty the tree
+        ' Empty the tree; the earlier selection goes with it
         ocxTree.ClearButHeader()
+        mSelectedNode = Nothing
 
         ' Fill the tree
         For Each lRow In mUseList.Rows

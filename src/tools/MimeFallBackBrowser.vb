@@ -87,6 +87,8 @@ Public Class MimeFallBackBrowser
 			mInitializing = False
 		Catch ex As Exception
 			Log.Trace.Exception(ex, Nothing)
+			Me.Cursor = Cursors.Default
+			mInitializing = False
 		End Try
 	End Sub
 	Private Sub SetDialogTexts()
@@ -143,7 +145,7 @@ Public Class MimeFallBackBrowser
 		Dim lPathSplit As String() = lPath.Split(New Char() {"/"c})
 		Dim lPathSplitIndex As Integer = 0
 		Dim lMinimumIndex As Integer = 0
-		While lPathSplit.Length >= lPathSplitIndex And lPathSplit(lPathSplitIndex) = ""
+		While lPathSplit.Length > lPathSplitIndex AndAlso lPathSplit(lPathSplitIndex) = ""
 			lPathSplitIndex += 1
 			lMinimumIndex += 1
 		End While
@@ -160,9 +162,9 @@ Public Class MimeFallBackBrowser
 		Dim lResult As Boolean = com.sap.bi.et.common.BexMime.Services.GetFolders(lFullSearchPath, mFolderArray, mFileArray, mServicesException)
 
 		If Not lResult Then
-			' Only a failure at the first level falls back to "/sap/bw"; deeper failures show a
-			' message and keep the levels already loaded.
-			If (lIndex = 2) Then
+			' Only a failure at the first level falls back to "/sap/bw", once; deeper failures, and
+			' a failure of "/sap/bw" itself, show a message and keep the levels already loaded.
+			If (lIndex = 2) AndAlso lFullSearchPath <> "/sap/bw" Then
 				Path = "/sap/bw"
 				LoadPathRecursive(Path, 2)
 				Exit Sub
@@ -447,7 +449,7 @@ Public Class MimeFallBackBrowser
 		Dim lPathSplit As String() = lPath.Split(New Char() {"/"c})
 		Dim lPathSplitIndex As Integer = 0
 		Dim lMinimumIndex As Integer = 0
-		While lPathSplit.Length >= lPathSplitIndex And lPathSplit(lPathSplitIndex) = ""
+		While lPathSplit.Length > lPathSplitIndex AndAlso lPathSplit(lPathSplitIndex) = ""
 			lPathSplitIndex += 1
 			lMinimumIndex += 1
 		End While
@@ -458,7 +460,7 @@ Public Class MimeFallBackBrowser
 		Next
 
 		For Each lChildNode As Syncfusion.Windows.Forms.Tools.TreeNodeAdv In trvFolders.Nodes
-			If CStr(lChildNode.Tag).EndsWith(lPathSplit(lPathSplitIndex)) Then
+			If CStr(lChildNode.Tag).EndsWith("/" + lPathSplit(lPathSplitIndex)) Then
 				CreatePathNode(lChildNode, lPathSplit, lPathSplitIndex + 1, lMinimumIndex)
 				Exit Sub
 			End If
@@ -492,7 +494,7 @@ Public Class MimeFallBackBrowser
 	Private Sub CreatePathNode(ByVal lNode As Syncfusion.Windows.Forms.Tools.TreeNodeAdv, ByVal lPathSplit As String(), ByVal lIndex As Integer, ByVal lMinimumIndex As Integer)
 		If lIndex < lPathSplit.Length Then
 			For Each lChildNode As Syncfusion.Windows.Forms.Tools.TreeNodeAdv In lNode.Nodes
-				If CStr(lChildNode.Tag).EndsWith(lPathSplit(lIndex)) Then
+				If CStr(lChildNode.Tag).EndsWith("/" + lPathSplit(lIndex)) Then
 					CreatePathNode(lChildNode, lPathSplit, lIndex + 1, lMinimumIndex)
 					Exit Sub
 				End If
@@ -500,15 +502,21 @@ Public Class MimeFallBackBrowser
 
 			Dim lNewChildNode As New Syncfusion.Windows.Forms.Tools.TreeNodeAdv(lPathSplit(lIndex))
 			lNode.Nodes.Add(lNewChildNode)
-			lNode.Tag = ""
+			lNewChildNode.Tag = ""
 			For i As Integer = lIndex To lMinimumIndex Step -1
-				lNode.Tag = (lPathSplit(i) + "/") + CStr(lNode.Tag)
+				lNewChildNode.Tag = (lPathSplit(i) + "/") + CStr(lNewChildNode.Tag)
 			Next
-			lNode.Tag = "/" + CStr(lNode.Tag)
-			lNode.Tag = CStr(lNode.Tag).Substring(0, CStr(lNode.Tag).LastIndexOf("/"))
-			lNode.OpenImgIndex = 43
-			lNode.ClosedImgIndex = 43
-			lNode.NoChildrenImgIndex = 43
+			lNewChildNode.Tag = "/" + CStr(lNewChildNode.Tag)
+			lNewChildNode.Tag = CStr(lNewChildNode.Tag).Substring(0, CStr(lNewChildNode.Tag).LastIndexOf("/"))
+			Dim lBeXMimeFile As New com.sap.bi.et.common.BexMime.Services.BExMimeFile
+			lBeXMimeFile.Type = "M_FOLDER"
+			lBeXMimeFile.Description = lNewChildNode.Text
+			lBeXMimeFile.FullPath = CStr(lNewChildNode.Tag)
+			lBeXMimeFile.Url = lNewChildNode.Text
+			lNewChildNode.TagObject = lBeXMimeFile
+			lNewChildNode.OpenImgIndex = 43
+			lNewChildNode.ClosedImgIndex = 43
+			lNewChildNode.NoChildrenImgIndex = 43
 			lNewChildNode.Expand()
 			CreatePathNode(lNewChildNode, lPathSplit, lIndex + 1, lMinimumIndex)
 		End If
@@ -521,7 +529,7 @@ Public Class MimeFallBackBrowser
 		Dim lPathSplit As String() = lPath.Split(New Char() {"/"c})
 		Dim lPathSplitIndex As Integer = 0
 		Dim lMinimumIndex As Integer = 0
-		While lPathSplit.Length >= lPathSplitIndex And lPathSplit(lPathSplitIndex) = ""
+		While lPathSplit.Length > lPathSplitIndex AndAlso lPathSplit(lPathSplitIndex) = ""
 			lPathSplitIndex += 1
 			lMinimumIndex += 1
 		End While
@@ -530,9 +538,10 @@ Public Class MimeFallBackBrowser
 		Next
 
 		For Each lChildNode As Syncfusion.Windows.Forms.Tools.TreeNodeAdv In trvFolders.Nodes
-			' A node matches when its Tag ends with the segment, with or without a trailing slash;
-			' the first match in child order wins. Nothing is returned when no top node matches.
-			If CStr(lChildNode.Tag).EndsWith(lPathSplit(lPathSplitIndex) + "/") OrElse CStr(lChildNode.Tag).EndsWith(lPathSplit(lPathSplitIndex)) Then
+			' A node matches when its Tag ends with the whole segment, with or without a trailing
+			' slash; the first match in child order wins. Nothing is returned when no top node
+			' matches.
+			If CStr(lChildNode.Tag).EndsWith("/" + lPathSplit(lPathSplitIndex) + "/") OrElse CStr(lChildNode.Tag).EndsWith("/" + lPathSplit(lPathSplitIndex)) Then
 				Return GetPathNode(lChildNode, lPathSplit, lPathSplitIndex + 1)
 			End If
 		Next
@@ -546,7 +555,7 @@ Public Class MimeFallBackBrowser
 		End If
 
 		For Each lChildNode As Syncfusion.Windows.Forms.Tools.TreeNodeAdv In lNode.Nodes
-			If CStr(lChildNode.Tag).EndsWith(lPathSplit(lIndex) + "/") OrElse CStr(lChildNode.Tag).EndsWith(lPathSplit(lIndex)) Then
+			If CStr(lChildNode.Tag).EndsWith("/" + lPathSplit(lIndex) + "/") OrElse CStr(lChildNode.Tag).EndsWith("/" + lPathSplit(lIndex)) Then
 				Return GetPathNode(lChildNode, lPathSplit, lIndex + 1)
 			End If
 		Next
@@ -564,7 +573,7 @@ Public Class MimeFallBackBrowser
 		Try
 			Dim lCurrentNode As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = trvFolders.SelectedNode
 			If lCurrentNode Is Nothing Then
-				Exit Sub
+				Exit Try
 			End If
 			If Not lCurrentNode.TagObject Is Nothing Then
 				Dim lBExMimeFile As com.sap.bi.et.common.BexMime.Services.BExMimeFile = lCurrentNode.TagObject
@@ -661,6 +670,7 @@ Public Class MimeFallBackBrowser
 			Exit Sub
 		End If
 		Me.Cursor = Cursors.WaitCursor
+		mSelfRatioUpdate = True
 		Try
 			If lstFolder.SelectedItems.Count > 0 Then
 				Dim lItem As ListViewItem
@@ -680,6 +690,7 @@ Public Class MimeFallBackBrowser
 		Catch ex As Exception
 			Log.Trace.Exception(ex, Nothing)
 		End Try
+		mSelfRatioUpdate = False
 		Me.Cursor = Cursors.Default
 	End Sub
 
@@ -702,7 +713,10 @@ Public Class MimeFallBackBrowser
 		Dim lPathNode As Syncfusion.Windows.Forms.Tools.TreeNodeAdv = GetPathNode(Path)
 		trvFolders.SelectedNode = lPathNode
 		trvFolders.ActiveNode = lPathNode
+		' Resets of sliders and size fields in UpdateNode must not be taken as user resizing.
+		mSelfRatioUpdate = True
 		UpdateNode(lPathNode, True)
+		mSelfRatioUpdate = False
 		If mCausedByListSelection = False Then
 			FillUpList(Path)
 		End If

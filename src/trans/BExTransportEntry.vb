@@ -24,8 +24,8 @@ Namespace trans
                 Return mPackageInfo
             End Get
             Set(ByVal Value As BExObjectPackageInfo)
-                ' mPackageInfo must be set first, because assigning txtRequest.Text raises
-                ' TextChanged, which writes into mPackageInfo.
+                ' mPackageInfo must be set first, because assigning txtPackage.Text and
+                ' txtRequest.Text raises TextChanged, which writes into mPackageInfo.
                 mPackageInfo = Value
                 txtPackage.Text = Value.PackageName
                 txtRequest.Text = Value.Request
@@ -33,10 +33,14 @@ Namespace trans
         End Property
 
         ''' <summary>
-        ''' Only the request is written back; edits in the package box never reach mPackageInfo.
+        ''' The request and the package are written back as they are typed.
         ''' </summary>
         Private Sub txtRequest_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtRequest.TextChanged
             mPackageInfo.Request = txtRequest.Text
+        End Sub
+
+        Private Sub txtPackage_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPackage.TextChanged
+            mPackageInfo.PackageName = txtPackage.Text
         End Sub
 
 #End Region

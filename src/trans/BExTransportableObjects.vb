@@ -8,7 +8,7 @@ Public Class BExTransportableObjects
 
     ''' <summary>
     ''' Values start at 1, so the enum default of 0 matches no member. RunValidation returns 0 when
-    ''' no branch assigns a result.
+    ''' no branch assigns a result, and INCORRECT when the check rejects objects or fails.
     ''' </summary>
     Public Enum ValidationResult
         OK = 1
@@ -134,11 +134,14 @@ Public Class BExTransportableObjects
                 End If
             ElseIf result = BExTransportServices.TransportValidationResult.TRANSPORT_OK Then
                 RunValidation = ValidationResult.OK
+            ElseIf result = BExTransportServices.TransportValidationResult.TRANSPORT_INCORRECT Then
+                RunValidation = ValidationResult.INCORRECT
             Else
                 Log.Trace.Fail("wrong result", "")
             End If
         Catch ex As Exception
             Log.Trace.Exception(ex, Nothing)
+            RunValidation = ValidationResult.INCORRECT
         End Try
     End Function
 End Class
