@@ -7,7 +7,7 @@ Imports Syncfusion.Windows.Forms.Tools.XPMenus
 
 Public Class ControlTests
 
-    ' Job 9: messages reach every status bar; the system panel follows the connection; a click opens system information.
+    ' Messages reach every status bar; the system panel follows the connection; a click opens system information.
     <Fact>
     Public Sub StatusBarShowsMessagesAndTheSystem()
         LogOnTo()
@@ -45,7 +45,7 @@ Public Class ControlTests
         End Try
     End Sub
 
-    ' Job 9: the busy counter counts starts and stops per application.
+    ' The busy counter counts starts and stops per application.
     <Fact>
     Public Sub BusyCounterCountsStartsAndStops()
         BExSBMgr.ResetBusy("T9")
@@ -58,7 +58,7 @@ Public Class ControlTests
         Assert.False(BExSBMgr.Busy("OTHER"))
     End Sub
 
-    ' Job 16: the OK/Cancel control shows Help, OK and Cancel, and OK takes the focus when it is shown.
+    ' The OK/Cancel control shows Help, OK and Cancel, and OK takes the focus when it is shown.
     <Fact>
     Public Sub OKCancelControlShowsItsButtonsWithOKFocused()
         Dim lButtons As New BExOKCancel.ctlOKCancel
@@ -94,7 +94,7 @@ Public Class ControlTests
         Assert.True(lHelped)
     End Sub
 
-    ' Job 10: the prompt box shows the caller's title and the buttons of the style, focused on the default one, and
+    ' The prompt box shows the caller's title and the buttons of the style, focused on the default one, and
     ' returns the one pressed; the close box answers Cancel.
     <Fact>
     Public Sub PromptBoxReturnsThePressedButton()
@@ -143,7 +143,7 @@ Public Class ControlTests
         Assert.Equal(DialogResult.Cancel, Drive(Function() FrmBExPrompt.PromptBox("Retry?", MsgBoxStyle.RetryCancel, "Retry"), Click("Cancel")))
     End Sub
 
-    ' Job 13: entered texts go into the history, which a new combo of the same name gets back.
+    ' Entered texts go into the history, which a new combo of the same name gets back.
     <Fact>
     Public Sub HistoryComboKeepsEnteredTexts()
         Dim lName As String = "HistoryCombo" & Guid.NewGuid.ToString("N")
@@ -161,7 +161,7 @@ Public Class ControlTests
         lForm.Close()
     End Sub
 
-    ' Job 14: Tab moves into and out of the toolbar; the items' texts become their tooltips for screen readers.
+    ' Tab moves into and out of the toolbar; the items' texts become their tooltips for screen readers.
     <Fact>
     Public Sub ToolbarTakesAndPassesTheFocus()
         Dim lBefore As New TextBox, lAfter As New TextBox
@@ -203,7 +203,7 @@ Public Class ControlTests
         End Sub
     End Class
 
-    ' Job 17: Ctrl+F finds a node, F3 the next one; the watermark text is drawn.
+    ' Ctrl+F finds a node, F3 the next one; the watermark text is drawn.
     <Fact>
     Public Sub TreeFindsNodesWithCtrlFAndF3()
         Dim lTree As New SearchableTree

@@ -7,7 +7,7 @@ Public Class DidYouKnowTests
                                     "TIPS" & vbTab & "11" & vbTab & "Drag columns" & vbTab & "Columns move by drag and drop." & vbLf & _
                                     "TIPS" & vbTab & "12" & vbTab & "Use filters" & vbTab & "Filters keep results small." & vbLf
 
-    ' Job 27: the form steps through the class's messages with Next and Prev; "don't show again" hides the tip of the day.
+    ' The form steps through the class's messages with Next and Prev; "don't show again" hides the tip of the day.
     <Fact>
     Public Sub FormStepsThroughTheMessagesAndHonoursDontShowAgain()
         LogOnTo("messages.txt", cTips)
@@ -39,7 +39,7 @@ Public Class DidYouKnowTests
         Assert.Null(BExDidYouKnowProcessor.getProcessor("NOTIPS"))
     End Sub
 
-    ' Job 27: inside a host's control the processor shows a message and moves on by itself.
+    ' Inside a host's control the processor shows a message and moves on by itself.
     <Fact>
     Public Sub ControlShowsAMessageAndAdvancesByItself()
         LogOnTo("messages.txt", cTips)

@@ -3,7 +3,7 @@ Imports com.sap.bi.et.Common.BExControls
 
 Public Class HistoryTextBoxTests
 
-    ' Job 12: the value is read from and written to the registry as RegMode says.
+    ' The value is read from and written to the registry as RegMode says.
     <Fact>
     Public Sub ValueFollowsTheRegistryModes()
         Dim lApp As String = "HTB" & Guid.NewGuid.ToString("N")
@@ -28,7 +28,7 @@ Public Class HistoryTextBoxTests
         End Try
     End Sub
 
-    ' Job 12: keys committed to the history come back, newest first, in the drop-down of a new box.
+    ' Keys committed to the history come back, newest first, in the drop-down of a new box.
     <Fact>
     Public Sub CommittedKeysComeBackInANewBox()
         Dim lApp As String = "HTB" & Guid.NewGuid.ToString("N")

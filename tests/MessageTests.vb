@@ -10,7 +10,7 @@ Public Class MessageTests
         Return lRow
     End Function
 
-    ' Job 1: the message box lists the messages; the flag box starts with the caller's value and OK hands it back.
+    ' The message box lists the messages; the flag box starts with the caller's value and OK hands it back.
     <Fact>
     Public Sub MessageBoxListsTheMessagesAndHandsBackTheFlag()
         Dim lMessages As New BExMessages
@@ -44,7 +44,7 @@ Public Class MessageTests
         Assert.True(CommunicationFactory.BExUserSettings.DisplayMessagesAutomatically)
     End Sub
 
-    ' Job 1: a double-click writes the message's long text to an HTML file and opens it in the browser.
+    ' A double-click writes the message's long text to an HTML file and opens it in the browser.
     <Fact>
     Public Sub DoubleClickOpensTheLongTextInTheBrowser()
         LogOnTo("messages.txt", "RSWAD" & vbTab & "7" & vbTab & "Report &1 locked" & vbTab & "Report &1 is locked by another user.")
@@ -64,7 +64,7 @@ Public Class MessageTests
         Assert.Equal("Report Q1 is locked by another user.", IO.File.ReadAllText(lFile))
     End Sub
 
-    ' Job 1: a call without messages must not hide the list of later calls.
+    ' A call without messages must not hide the list of later calls.
     <Fact>
     Public Sub MessageBoxShowsTheListAgainAfterACallWithoutMessages()
         Dim lVisible As Boolean
@@ -79,7 +79,7 @@ Public Class MessageTests
         Assert.True(lVisible)
     End Sub
 
-    ' Job 2: server tables become messages classified by type, with their long text from the server.
+    ' Server tables become messages classified by type, with their long text from the server.
     <Fact>
     Public Sub ServerMessagesAreClassifiedAndReadTheirLongText()
         LogOnTo("messages.txt", "RSBOLAP" & vbTab & "12" & vbTab & "Query &1 fails" & vbTab & "Query &1 has no data")
@@ -96,7 +96,7 @@ Public Class MessageTests
         Assert.Same(BExMessageType.Warning, lMessages(0).Type)
     End Sub
 
-    ' Job 2: rows of other tables are read by reflection; a failed call without messages gives text 118.
+    ' Rows of other tables are read by reflection; a failed call without messages gives text 118.
     <Fact>
     Public Sub AnyTableIsReadAndAFailedCallWithoutMessagesGivesText118()
         LogOnTo("texts.txt", "RSOBJS_DIALOGTEXTS" & vbTab & "118" & vbTab & "Server failed")
@@ -123,7 +123,7 @@ Public Class MessageTests
         Assert.Same(BExMessageType.Success, New BExMessages().MaxMessageType)
     End Sub
 
-    ' Job 3: a critical box, then log off.
+    ' A critical box, then log off.
     <Fact>
     Public Sub FatalServerErrorLogsOffAfterTheBox()
         LogOnTo()
@@ -137,7 +137,7 @@ Public Class MessageTests
         Assert.False(CommunicationFactory.Connected)
     End Sub
 
-    ' Job 6: the RFC error report; True when the user aborts.
+    ' The RFC error report; True when the user aborts.
     <Fact>
     Public Sub FatalMessagesReturnTrueOnAbort()
         Dim lTable As New RSWAD.BICS_PROV_T_MESSAGE
@@ -147,7 +147,7 @@ Public Class MessageTests
         Assert.False(BExCATerminalIllness.processFatalMessages(New RZX2.BICS_PROV_T_MESSAGE, 0, ""))
     End Sub
 
-    ' Job 15: the RFC messages dialog lists MsgInfo and, below it, MsgArray in columns wide enough to read.
+    ' The RFC messages dialog lists MsgInfo and, below it, MsgArray in columns wide enough to read.
     <Fact>
     Public Sub RfcMessagesDialogListsTheMessages()
         Dim lForm As New BExControls.BExfrmRFCMessages
@@ -161,7 +161,7 @@ Public Class MessageTests
         Assert.True(lForm.lstRFCMsg.Columns(0).Width >= TextRenderer.MeasureText(lForm.lstRFCMsg.Items(1).Text, lForm.lstRFCMsg.Font).Width)
     End Sub
 
-    ' Job 29: the message form opens with its default title and flag text from the text pool.
+    ' The message form opens with its default title and flag text from the text pool.
     <Fact>
     Public Sub MessageFormOpensWithItsDefaultTexts()
         LogOnTo("texts.txt", "RSOBJS_DIALOGTEXTS" & vbTab & "900" & vbTab & "Server Messages")

@@ -43,7 +43,7 @@ Public Class MimeTests
         Next
     End Sub
 
-    ' Job 18: the picker opens on a deeper path, goes up and into folders, previews and returns the chosen image.
+    ' The picker opens on a deeper path, goes up and into folders, previews and returns the chosen image.
     <Fact>
     Public Sub BrowserPicksAnImageFromTheRepository()
         LogOnToRepository()
@@ -95,7 +95,7 @@ Public Class MimeTests
         Return String.Join(",", lTexts.ToArray)
     End Function
 
-    ' Job 19: the list view picker lists the folder, goes into a sub-folder and back, loads thumbnails with Reload All and returns the image.
+    ' The list view picker lists the folder, goes into a sub-folder and back, loads thumbnails with Reload All and returns the image.
     <Fact>
     Public Sub FallBackBrowserListsLoadsThumbnailsAndReturnsTheImage()
         LogOnToRepository()
@@ -156,7 +156,7 @@ Public Class MimeTests
         Assert.Contains("'/sap/bw' was not found", lReported)
     End Sub
 
-    ' Job 20: folders, files and images from the server; an image dumped to a file.
+    ' Folders, files and images from the server; an image dumped to a file.
     <Fact>
     Public Sub ServicesReadTheRepositoryAndDumpAnImage()
         LogOnToRepository()

@@ -24,7 +24,7 @@ Public Class OpenHistoryTests
         BExOpenHistory.RecordDocumentClose("Q_SALES", cQuery)
     End Sub
 
-    ' Job 25: recorded objects fill the menus newest first, come back after a reload, and a chosen entry raises SelectOpenEntry.
+    ' Recorded objects fill the menus newest first, come back after a reload, and a chosen entry raises SelectOpenEntry.
     <Fact>
     Public Sub OpenHistoryFillsTheMenusAndRaisesTheChosenEntry()
         RecordSome()
@@ -63,7 +63,7 @@ Public Class OpenHistoryTests
         Assert.Equal(0, lMenu.MenuItems.Count)
     End Sub
 
-    ' Job 25: a menu set before logon gets the system's stored history at logon, which stays stored.
+    ' A menu set before logon gets the system's stored history at logon, which stays stored.
     <Fact>
     Public Sub MenuSetBeforeLogOnGetsTheStoredHistory()
         RecordSome()
@@ -78,7 +78,7 @@ Public Class OpenHistoryTests
         Assert.Equal(3, BExOpenHistory.GetCurrentList().Count)
     End Sub
 
-    ' Job 26: the link list shows the entries of one type as links; a click raises SelectOpenEntry.
+    ' The link list shows the entries of one type as links; a click raises SelectOpenEntry.
     <Fact>
     Public Sub LinkListShowsTheEntriesOfATypeAsLinks()
         RecordSome()

@@ -19,7 +19,7 @@ Public Class ServiceTests
         Return lWriter.ToString
     End Function
 
-    ' Job 4: the application error popup shows the tool info and both log-file links; a link opens in the browser.
+    ' The application error popup shows the tool info and both log-file links; a link opens in the browser.
     <Fact>
     Public Sub AssertPopupShowsToolInfoAndBothLogLinks()
         Dim lLog As String = Path.Combine(Path.GetTempPath(), "bexlog_" & Guid.NewGuid.ToString("N") & ".log")
@@ -45,7 +45,7 @@ Public Class ServiceTests
         Assert.True(File.Exists(lLog))
     End Sub
 
-    ' Job 5: trace lines pass the level set for the application; failed checks pop up, or throw in unit-test mode.
+    ' Trace lines pass the level set for the application; failed checks pop up, or throw in unit-test mode.
     <Fact>
     Public Sub TraceWritesByLevelAndChecksPopUp()
         Environment.SetEnvironmentVariable("BEXTRACE_TESTAPP", "warning")
@@ -74,7 +74,7 @@ Public Class ServiceTests
         End Try
     End Sub
 
-    ' Job 5: unhandled exceptions of the GUI thread are traced once the handlers are registered.
+    ' Unhandled exceptions of the GUI thread are traced once the handlers are registered.
     <Fact>
     Public Sub UnhandledGuiExceptionsAreTraced()
         Handlers.RegisterUnhandledExceptionsHandlers()
@@ -92,7 +92,7 @@ Public Class ServiceTests
         End Try
     End Sub
 
-    ' Job 7: files written from blob rows, entity conversion for a non-Unicode server, day names.
+    ' Files written from blob rows, entity conversion for a non-Unicode server, day names.
     <Fact>
     Public Sub ClientServicesWriteFilesAndConvertText()
         LogOnTo()
@@ -122,7 +122,7 @@ Public Class ServiceTests
         Assert.Equal(New Date(2020, 3, 4).ToShortDateString, BExCAServices.BExCATextServices.NiceDeltaDayString(New Date(2020, 3, 4)))
     End Sub
 
-    ' Job 24: 0 when the report has texts in the connection's language, -1 when not or disconnected.
+    ' 0 when the report has texts in the connection's language, -1 when not or disconnected.
     <Fact>
     Public Sub ReportTextStatusFollowsTheServersTextPool()
         LogOnTo("textpool.txt", "REP" & vbTab & "SALES" & vbTab & "T1" & vbTab & "EN" & vbTab & "Sales" & vbLf & _
@@ -133,7 +133,7 @@ Public Class ServiceTests
         Assert.Equal(-1, BExTextsServices.BExTexts.DetermineReportStatus("SALES"))
     End Sub
 
-    ' Job 11: a localized text for each IO exception kind.
+    ' A localized text for each IO exception kind.
     <Fact>
     Public Sub FileErrorMessagesNameTheKindAndTheFile()
         LogOnTo("texts.txt", vbTab & "IID_ERRMSG_PATHTOOLONG" & vbTab & "Path too long: &2")

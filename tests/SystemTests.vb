@@ -12,7 +12,7 @@ Public Class SystemTests
         CType(iForm.Controls.Find(iName, True)(0), Button).PerformClick()
     End Sub
 
-    ' Job 8: the tabbed dialog of the connection; log off and on from it; the technical names window.
+    ' The tabbed dialog of the connection; log off and on from it; the technical names window.
     <Fact>
     Public Sub SystemInformationShowsTheConnectionAndLogsOffAndOn()
         LogOnTo()
@@ -38,7 +38,7 @@ Public Class SystemTests
         Assert.True(CommunicationFactory.Connected)
     End Sub
 
-    ' Job 8: with the transport dialog active and no GUI attached, the user is asked to log on again with it.
+    ' With the transport dialog active and no GUI attached, the user is asked to log on again with it.
     <Fact>
     Public Sub CheckCTOAndGuiAttachedLogsOnAgainWithTheGui()
         Dim lFolder As String = LogOnTo()

@@ -13,7 +13,7 @@ Public Class TextPoolTests
         Return String.Join("|", lLines).Replace(vbTab, " ")
     End Function
 
-    ' Job 23: an added, a changed and a deleted text reach the server; OK returns the selected key.
+    ' An added, a changed and a deleted text reach the server; OK returns the selected key.
     <Fact>
     Public Sub EditedTextsReachTheServerAndOKReturnsTheKey()
         Dim lFolder As String = LogOnTo("textpool.txt", cPool)
@@ -46,7 +46,7 @@ Public Class TextPoolTests
         Assert.Equal("HELLO", lKey)
     End Sub
 
-    ' Job 23: Cancel returns no key and changes nothing; without change rights the grid stays read-only; OK on an empty list returns no key.
+    ' Cancel returns no key and changes nothing; without change rights the grid stays read-only; OK on an empty list returns no key.
     <Fact>
     Public Sub CancelChangesNothingAndRightsAreKept()
         Dim lFolder As String = LogOnTo("textpool.txt", cPool)

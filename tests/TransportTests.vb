@@ -19,7 +19,7 @@ Public Class TransportTests
         Return lInfo
     End Function
 
-    ' Job 21: a complete set passes; the server's layer lands on the objects.
+    ' A complete set passes; the server's layer lands on the objects.
     <Fact>
     Public Sub CompleteObjectsPassTheTransportCheck()
         LogOnTo("system.txt", "TRANSPORT_LAYER" & vbTab & "ZQ7B")
@@ -29,7 +29,7 @@ Public Class TransportTests
         Assert.False(lObject.isRequestRequired)
     End Sub
 
-    ' Job 21: the three other verdicts of the server.
+    ' The three other verdicts of the server.
     <Fact>
     Public Sub TransportCheckAsksForPackageOrRequestOrRejects()
         LogOnTo()
@@ -45,7 +45,7 @@ Public Class TransportTests
         Assert.Equal(BExTransportableObjects.ValidationResult.INCORRECT, lResult)
     End Sub
 
-    ' Job 22: the dialog asks for package and request and writes them onto all objects.
+    ' The dialog asks for package and request and writes them onto all objects.
     <Fact>
     Public Sub DialogWritesPackageAndRequestOntoTheObjects()
         LogOnTo()
@@ -61,7 +61,7 @@ Public Class TransportTests
         Assert.Equal("ZSALES|Q7BK900002", lSecond.PackageName & "|" & lSecond.Request)
     End Sub
 
-    ' Job 22: one entry per transport layer; the request entered reaches every object of that layer, whatever its package.
+    ' One entry per transport layer; the request entered reaches every object of that layer, whatever its package.
     <Fact>
     Public Sub DialogAsksForOneRequestPerLayer()
         Dim lDialog As New BExTransportDialog

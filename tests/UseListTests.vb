@@ -3,7 +3,7 @@ Imports com.sap.bi.et.Common.BExTree
 
 Public Class UseListTests
 
-    ' Job 28: made as its hosts make it; one folder per object type with the using objects in columns.
+    ' Made as its hosts make it; one folder per object type with the using objects in columns.
     <Fact>
     Public Sub WhereUsedListShowsAFolderPerType()
         LogOnTo()
