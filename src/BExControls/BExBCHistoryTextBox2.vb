@@ -283,7 +283,7 @@ Public Class BExBCHistoryTextBox2
         If mGUID Is Nothing OrElse mGUID = String.Empty Then
             mGUID = BExGUID.GetGuid25
         End If
-        BExBCHighLight.Highlight(CType(Me, Control), iHighLightStyle, mGUID)
+        BExBCHighLight.Highlight(Me, iHighLightStyle, mGUID)
 
     End Sub
 #Region "History for enter leave"
@@ -377,7 +377,7 @@ Public Class BExBCHistoryTextBox2
         MyBaseDatasource = Nothing
         ' After this, isOperational is true and key-change events are no longer suppressed for
         ' lack of a data source.
-        oDatasource = CType(Me.mHistory, System.Collections.IList)
+        oDatasource = Me.mHistory
         If smDebug Then
             DebugOut("Merge oDataSource with mHistory! ")
         End If
@@ -1171,11 +1171,11 @@ Public Class BExBCHistoryTextBox2
         End If
         ' Important set it the very first time
 
-        If Me.MyBaseSelectedIndex >= 0 AndAlso Me.MyBaseSelectedIndex < CType(Me.mHistory, ArrayList).Count Then
+        If Me.MyBaseSelectedIndex >= 0 AndAlso Me.MyBaseSelectedIndex < Me.mHistory.Count Then
             mFilterOff = True
             If smDebug Then DebugOut("Commit SetFIlter Off" & Me.mHistory.Filter)
             'Reset Filter after a new item isselected
-            Dim lObject As Object = CType(Me.mHistory, ArrayList)(Me.MyBaseSelectedIndex)
+            Dim lObject As Object = Me.mHistory(Me.MyBaseSelectedIndex)
             If smDebug Then
                 DebugOut("TheOne: ", lObject)
             End If

@@ -82,8 +82,8 @@ Partial Friend Class BExMessagePopup
     ''' -----------------------------------------------------------------------------
     Private Sub lstMessageList_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstMessageList.DoubleClick
         Try
-            If Not CType(lstMessageList.SelectedItems(0), ListViewItem) Is Nothing Then
-                Dim item As IBExMessage = CType(CType(lstMessageList.SelectedItems(0), ListViewItem).Tag, IBExMessage)
+            If Not lstMessageList.SelectedItems(0) Is Nothing Then
+                Dim item As IBExMessage = CType(lstMessageList.SelectedItems(0).Tag, IBExMessage)
                 Dim fname As String = CreateHelpFile(item)
 
                 ' The path is quoted so spaces in TEMP still reach the browser as one argument.

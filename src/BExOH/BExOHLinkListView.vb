@@ -152,7 +152,7 @@ Public Class BExOHLinkListView
     End Class
 
     Private Shared Sub lblLinkName_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblLinkName.LinkClicked
-        StartTemplate(CType(CType(CType(sender, LinkLabel).Parent.Tag, Object), BExOHdtsOpenHistory.dtaBExOHRow))
+        StartTemplate(CType(CType(sender, LinkLabel).Parent.Tag, BExOHdtsOpenHistory.dtaBExOHRow))
     End Sub
 
 #End Region

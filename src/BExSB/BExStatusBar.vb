@@ -138,7 +138,7 @@ Public Class BExStatusBar
         ' Terminate must be called when the bar is no longer used.
         AddHandler CommunicationFactory.MainConnectionChanged, AddressOf CommunicationFactory_MainConnectionChanged
 
-        pnlSystem.Icon = Image2Icon(SmallImageList.Images(371), Color.FromArgb(255, 0, 255))
+        pnlSystem.Icon = Image2Icon(SmallImageList.Images(371), Color.Fuchsia)
         ' The event only reports later changes, so the current connection is shown right away.
         SetConnection(CommunicationFactory.SAPConnection)
     End Sub

@@ -679,7 +679,7 @@ Partial Public Class Browser
 		Dim lActualPath As String = Services.PrepareMimePath(iMime.FullPath)
 
 		'...and up-folder button if not /sap/bw
-		btnUp.Enabled = CBool(IIf(Len(lActualPath) > Len(lRootPath), True, False))
+		btnUp.Enabled = Len(lActualPath) > Len(lRootPath)
 
 	End Sub
 

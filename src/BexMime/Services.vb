@@ -396,19 +396,15 @@ Namespace BexMime
             End Function
 
             Public Function ToStringFull() As String
-                Dim res As String = ""
-                res &= ("" _
-                     & "Type " & Me.Type & Chr(13) & Chr(10) _
-                     & "Url " & Me.Url & Chr(13) & Chr(10) _
-                     & "Description " & Me.Description & Chr(13) & Chr(10) _
-                     & "Loio " & Me.Loio & Chr(13) & Chr(10) _
-                     & "Length " & Me.Length & Chr(13) & Chr(10) _
-                     & "FullPath " & Me.FullPath & Chr(13) & Chr(10) _
-                     & "FullMimePath " & Me.FullMimePath & Chr(13) & Chr(10) _
-                     & "CurrentWidth " & Me.CurrentWidth & Chr(13) & Chr(10) _
-                     & "CurrentHeight " & Me.CurrentHeight & Chr(13) & Chr(10) _
-                     )
-                Return res
+                Return "Type " & Me.Type & vbCrLf _
+                     & "Url " & Me.Url & vbCrLf _
+                     & "Description " & Me.Description & vbCrLf _
+                     & "Loio " & Me.Loio & vbCrLf _
+                     & "Length " & Me.Length & vbCrLf _
+                     & "FullPath " & Me.FullPath & vbCrLf _
+                     & "FullMimePath " & Me.FullMimePath & vbCrLf _
+                     & "CurrentWidth " & Me.CurrentWidth & vbCrLf _
+                     & "CurrentHeight " & Me.CurrentHeight & vbCrLf
             End Function
         End Class
 
@@ -582,7 +578,7 @@ Namespace BexMime
                 ' images laden
                 If (lMime.LENGTH > 0) Then
                     ' ok länge bekannt  nur eigene daten weiterreichen ...
-                    Dim allBytes As Byte() = CType(System.Array.CreateInstance(GetType(Byte), returnFile.Length), Byte())
+                    Dim allBytes As Byte() = New Byte(returnFile.Length - 1) {}
                     Dim byteToWrite As Integer = 0
 
                     For Each lData In lTMimeData

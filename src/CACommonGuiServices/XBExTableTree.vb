@@ -19,8 +19,8 @@ Friend Class XBExTableTree
 
         ' The numbers are turned into images through BExImageServices, with -1 as the second
         ' argument, before the base NodesAddEx is called.
-        iImage = CType(BExImageServices.SAPImageBySAPIndex(iImgNr, -1), Image)
-        iSelectedImage = CType(BExImageServices.SAPImageBySAPIndex(iSelectedImgNr, -1), Image)
+        iImage = BExImageServices.SAPImageBySAPIndex(iImgNr, -1)
+        iSelectedImage = BExImageServices.SAPImageBySAPIndex(iSelectedImgNr, -1)
 
         Return NodesAddEx(iRoot, iAddType, iItemOpenKey, iObj, iImage, iSelectedImage, iNodeType)
     End Function

@@ -407,7 +407,7 @@ Public Class MimeFallBackBrowser
 		lItem.SubItems.Add(lSubItem)
 		lSubItem = New ListViewItem.ListViewSubItem(lItem, CStr(lBExMimeFile.Image.Width) + " x " + CStr(lBExMimeFile.Image.Height))
 		lItem.SubItems.Add(lSubItem)
-		lSubItem = New ListViewItem.ListViewSubItem(lItem, CStr(lBExMimeFile.Length) + "")
+		lSubItem = New ListViewItem.ListViewSubItem(lItem, CStr(lBExMimeFile.Length))
 		lItem.SubItems.Add(lSubItem)
 	End Sub
 
