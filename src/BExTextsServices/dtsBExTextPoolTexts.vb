@@ -296,8 +296,8 @@ Namespace BExTextsServices
             MyBase.Columns.Add(Me.columnTEXT)
             Me.columnKEY_N_TEXT = New DataColumn("KEY_N_TEXT", GetType(System.String), Nothing, System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnKEY_N_TEXT)
-            ' The default is a two-character string of double quotes, not an empty string. KEY and
-            ' TEXT have no default and start as DBNull.
+            ' LANGU starts empty; KEY_N_TEXT starts as a two-character string of double quotes. KEY
+            ' and TEXT have no default and start as DBNull.
             Me.columnLANGU.DefaultValue = CStr("")
             Me.columnKEY_N_TEXT.DefaultValue = CStr("""""")
         End Sub
